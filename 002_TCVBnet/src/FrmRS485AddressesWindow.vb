@@ -261,6 +261,62 @@ Partial Public Class FrmRS485AddressesWindow
         Do_Scan_All()
     End Sub
 
+    ''' <summary>
+    ''' Probes every address from the first to the last, loop after loop, until the loop number or Stop.
+    ''' Each address has a label at its place b..z (green when a board answered, red when none) and
+    ''' below it the count of its answers; LbLSuccessCounter holds the total.
+    ''' </summary>
+    Private Sub Do_Scan_All()
+        Dim sFirst As String = Get_RS485Address(txtRS485Addr)
+        Dim sLast As String = Get_RS485Address(txtLastAddress)
+        If sFirst = "" Or sLast = "" Then Exit Sub
+        Dim port As Integer = CType(cbxRS485_Port.Text, Integer)
+        Dim iLoopNumber As Integer = CInt(Val(txtLoopNumber.Text))
+        Dim iTotalSuccess As Integer = 0
+        Dim k, iLoop As Integer
+
+        Stop_All_Scan_Flag = False
+        BtnScanAll.Enabled = False
+        Me.btnStop.Enabled = True
+        Me.LbLLoopCounter.Visible = True
+        Me.txtLoopCounter.Visible = True
+        For k = Asc(sFirst) - Asc("b") To Asc(sLast) - Asc("b")
+            If Not lbl_Exists_Flag(k) Then
+                LBLAddressesResults(k) = New Label With {.Location = New Point(15 + 30 * k, 124), .Size = New Size(26, 24), _
+                    .TextAlign = ContentAlignment.MiddleCenter, .BorderStyle = BorderStyle.FixedSingle, .Text = Chr(Asc("b") + k)}
+                LbL_Arr_SuccessCounter(k) = New Label With {.Location = New Point(15 + 30 * k, 152), .Size = New Size(26, 20), _
+                    .TextAlign = ContentAlignment.MiddleCenter}
+                Controls.Add(LBLAddressesResults(k))
+                Controls.Add(LbL_Arr_SuccessCounter(k))
+                lbl_Exists_Flag(k) = True
+            End If
+            LBLAddressesResults(k).BackColor = SystemColors.Control
+            LbL_Arr_SuccessCounter(k).Text = "0"
+        Next k
+        LbLSuccessCounter.Text = "0"
+
+        For iLoop = 1 To iLoopNumber
+            txtLoopCounter.Text = iLoop.ToString
+            For k = Asc(sFirst) - Asc("b") To Asc(sLast) - Asc("b")
+                If Stop_All_Scan_Flag Then Exit For
+                If Is_TCIC_RS485Port(port, ":" & Chr(Asc("b") + k)) Then
+                    Col(k) = Color.Green
+                    LbL_Arr_SuccessCounter(k).Text = (CInt(LbL_Arr_SuccessCounter(k).Text) + 1).ToString
+                    iTotalSuccess += 1
+                    LbLSuccessCounter.Text = iTotalSuccess.ToString
+                Else
+                    Col(k) = Color.Red
+                End If
+                LBLAddressesResults(k).BackColor = Col(k)
+                Application.DoEvents()
+            Next k
+            If Stop_All_Scan_Flag Then Exit For
+        Next iLoop
+
+        BtnScanAll.Enabled = True
+        Me.btnStop.Enabled = False
+    End Sub
+
     Private Sub BtnFirstAddress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnFirstAddress.Click
         ' Scanning is unlocked step by step: first address, then last address, then Scan All.
         If Me.ScanAddress(txtRS485Addr) Then

@@ -8,7 +8,6 @@ Partial Public Class MDIGenForm
     Inherits System.Windows.Forms.Form
 
 #Region " Windows Form Designer generated code "
-    Private Const csTooltipfor_GrOutputs As String = "Only the outputs whose 'Output Mode' = 'Manual' may be changed manually." & ControlChars.CrLf & "'To Change current 'Output Mode' use menu ->'Setup' ->'Card Settings'."
 
 #End Region
 

@@ -12,8 +12,6 @@ Partial Public Class MDIGenForm
     ''' This is a relative path, so the file is read and written in the current working directory.
     ''' </summary>
     Private Const csTCIC_port_Config_File As String = "TCIC_port_Config_File.txt"
-    Private Const csTooltipfor_GrOutputs As String = "Only the outputs whose 'Output Mode' = 'Manual' may be changed manually." & vbCrLf & _
-        "'To Change current 'Output Mode' use menu ->'Setup' ->'Card Settings'."
 
 #Region "Windows Form Designer generated code "
 
@@ -292,7 +290,7 @@ Partial Public Class MDIGenForm
             Else 'Set Board parameters for the first time
 
                 i1 = 0
-                For i = 1 To Me.RealNumberOfPorts
+                For i = 1 To RealNumberOfPorts
                     If Me.Is_TCIC_Port(Me.iTCIC_ports(i)) Then
                         i1 = i1 + 1
                         ' With several cards, m_ModemPort ends on the last one found.
@@ -316,7 +314,7 @@ Partial Public Class MDIGenForm
     Private Function Get_First_TCIC_Port() As Integer
         Dim i As Integer
 
-        For i = 1 To Me.RealNumberOfPorts
+        For i = 1 To RealNumberOfPorts
             If Me.Is_TCIC_Port(Me.iTCIC_ports(i)) Then
                 Return CInt(Me.iTCIC_ports(i))
             End If
@@ -458,7 +456,7 @@ l_777:
 
     Public Function Is_port_in_File_TCIC_port(ByVal iPP As Integer) As Boolean
         Dim i As Integer, bRet As Boolean = False
-        For i = 1 To Me.RealNumberOfPorts
+        For i = 1 To RealNumberOfPorts
 
             If iPP = Me.iTCIC_ports(i) Then If Me.Is_TCIC_Port(iPP) Then bRet = True
         Next i

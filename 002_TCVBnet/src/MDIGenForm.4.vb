@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 Partial Public Class MDIGenForm
     Inherits System.Windows.Forms.Form
-    Public Const c_CRLF As String = vbCrLf
     '----------------------------------------------------------------------------------------
 
     '----------------------------------------------------------------------------------------

@@ -12,12 +12,13 @@ Imports Microsoft.Win32
 
 Partial Public Class MDIGenForm
 Inherits System.Windows.Forms.Form
-    Public Const c_CRLF As String = vbCrLf
 
 
     ''Cold Junction - related:
 
     Private Const ColdJunctionTimeInterval As Integer = 10000
+    Private Const cMaxStringLength As Integer = 72                          ' eight 9-character fields
+    Private Const cMaxGlobalBufferPointer As Integer = iGlobBufferSize      ' last index of the global filter buffer
 
     ''' <summary>
     ''' MinP and MaxP are updated in the caller's arrays, so the caller must seed them. Two samples
