@@ -29,7 +29,8 @@ Namespace Global.IO_Class_ud
 
         Private Const O_RDWR As Integer = 2, O_NOCTTY As Integer = &H100, O_NONBLOCK As Integer = &H800
         Private Const TCIFLUSH As Integer = 0
-        Private Const POLLIN As Short = 1
+        Private Const POLLIN As Short = 1, POLLOUT As Short = 4
+        Private Const EAGAIN As Integer = 11
 
         <StructLayout(LayoutKind.Sequential)>
         Private Structure PollFd
@@ -67,7 +68,10 @@ Namespace Global.IO_Class_ud
                 Array.Copy(Data, done, rest, 0, rest.Length)
                 Dim n As Integer = sys_write(m_Handle, rest, New IntPtr(rest.Length)).ToInt32
                 If n < 0 Then
-                    If Not WaitFor(&H4S, ReadTimeout) Then Throw New IO.IOException("Write Error")
+                    ' Only a full output buffer is waited for (EAGAIN); a port that went away fails the write.
+                    If Marshal.GetLastWin32Error() <> EAGAIN OrElse Not WaitFor(POLLOUT, ReadTimeout) Then
+                        Throw New IO.IOException("Write Error - Bytes Written " & done & " of " & Data.Length)
+                    End If
                 Else
                     done += n
                 End If
