@@ -147,19 +147,19 @@ Partial Public Class MDIGenForm
                     Response = MessageBox.Show(Msg, "Notification!!!", MessageBoxButtons.YesNo, _
                                 MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     If Response = DialogResult.Yes Then
-                        ' After the unlock, the resent command must answer exactly "OK" & CrLf
+                        ' After the unlock, the resent command must answer "OK" (read up to its CR)
                         ' before "X" is sent, and "X" gets a 1500 ms reply window.
                         DoUnlock("unL_X")
                         GetStartInformation(curSentString, cCompare, 50)
-                        If cCompare = "OK" & ControlChars.CrLf Then
+                        If cCompare = "OK" & ControlChars.Cr Then
                             curSentString = "X"
                             cCompare = Nothing
                             GetStartInformation("X", cCompare, 1500)
                             MySleep(30)
-                            If cCompare = "OK" & ControlChars.CrLf Then
+                            If cCompare = "OK" & ControlChars.Cr Then
                                 ii = ii + 1
-                                ' The attempt counter only grows after "X" is answered with "OK" &
-                                ' CrLf. After that the loop asks "r" again, and the third
+                                ' The attempt counter only grows after "X" is answered with "OK".
+                                ' After that the loop asks "r" again, and the third
                                 ' successful initialization that still reads out of range stops
                                 ' with the warning.
                                 If ii >= 3 Then
