@@ -230,10 +230,10 @@ Partial Public Class MDIGenForm
     End Function
 
     Private Sub MenuExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuExit.Click
-        ' End stops the process at once. Logging and the card settings must be dealt with inside
-        ' WarningBeforeExit before this point.
+        ' Logging and the card settings are dealt with inside WarningBeforeExit; then the card is
+        ' deselected and the program ends, as when the window is closed.
         If WarningBeforeExit() Then
-            End
+            MDIGenForm_Closed(Me, EventArgs.Empty)
         End If
     End Sub
 
