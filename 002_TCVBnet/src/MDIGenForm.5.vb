@@ -146,6 +146,7 @@ Here:
                                         m_CommPort.Read(4)
                                         remainChardstr = m_CommPort.InputStreamString
                                         GlobalObjects.curReturnString = GlobalObjects.curReturnString.Substring(4) & remainChardstr
+                                        theReceivedCTstr = GlobalObjects.curReturnString
                                     End If
                                 End If
                             End If

@@ -73,7 +73,8 @@ Module TcicCard
         Dim socat As Process = Process.Start(New ProcessStartInfo("socat", _
             "pty,raw,echo=0,link=" & Path.Combine(folder, com) & " pty,raw,echo=0,link=" & cardEnd) With {.UseShellExecute = False})
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not socat.HasExited Then socat.Kill()
-        While Not File.Exists(cardEnd) : Threading.Thread.Sleep(20) : End While
+        While Not (File.Exists(cardEnd) And File.Exists(Path.Combine(folder, com))) : Threading.Thread.Sleep(20) : End While
+        Threading.Thread.Sleep(200) ' socat sets both ends raw
         Port = New FileStream(cardEnd, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
         Dim reader As New Threading.Thread(AddressOf ReadPort) With {.IsBackground = True}
         reader.Start()

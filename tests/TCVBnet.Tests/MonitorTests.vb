@@ -128,4 +128,21 @@ Module MonitorTests
         AssertEqual(1, CallPrivate(f, "Get_FilterPointer"), "pointer after 512")
         AssertEqual(512 - 2 + 1, CallPrivate(f, "Get_OldestPointer"), "oldest after the wrap")
     End Sub
+    Public Sub TestNewDataTakesWholeLinesAndShowsOpenChannels()
+        Dim f As MDIGenForm = DemoMainWindow()
+        Virtual_TCIC_Flag = False
+        For i As Integer = 1 To 8 : TC_TypeStr(i) = "J" : SP_text(i) = "Manual" : Next
+        Dim fields As String() = {"   30.00", "   31.00", "   32.00", " 18030.2", "   34.00", "   35.00", "   36.00", "   37.00"}
+        Dim line As String = String.Join(vbTab, fields) & vbTab & "23.4    " & vbTab & "00000000" & "0" & vbCrLf
+        AssertEqual(92, line.Length, "data line length")
+        ' A line cut short is dropped without touching the windows.
+        CallPrivate(f, "GetNewData", line.Substring(0, 91), 0, 0, False)
+        AssertTrue(CurTCfrm(1).LbLDegrees.Text <> "30.0", "a short line was shown")
+        CallPrivate(f, "GetNewData", line, 0, 0, False)
+        AssertEqual("30.0", CurTCfrm(1).LbLDegrees.Text, "channel 1")
+        AssertEqual("Open", CurTCfrm(4).lblDviceType.Text, "a reading of 18030.2")
+        ' The eight readings alone (">") are a whole line too.
+        CallPrivate(f, "GetNewData", line.Substring(0, 72).Replace("30.00", "40.00"), 0, 0, False)
+        AssertEqual("40.0", CurTCfrm(1).LbLDegrees.Text, "channel 1 from a 72-character line")
+    End Sub
 End Module

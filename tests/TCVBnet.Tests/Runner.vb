@@ -1,30 +1,45 @@
 Imports System.Reflection
 
-''' <summary>Runs every Public Sub named Test* of this assembly's modules, each in a new empty working folder.</summary>
+''' <summary>
+''' Runs every Public Sub named Test* of this assembly's modules, each in its own process (the program keeps its
+''' state in modules and shared fields) and its own new empty working folder.
+''' </summary>
 Module Runner
-    Function Main() As Integer
+    Function Main(ByVal args() As String) As Integer
+        If args.Length = 1 Then Return RunOne(args(0))
         Dim passed As Integer = 0, failed As Integer = 0
-        Dim home As String = Directory.GetCurrentDirectory()
         For Each t As Type In GetType(Runner).Assembly.GetTypes()
             For Each m As MethodInfo In t.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
                 If Not m.Name.StartsWith("Test") Then Continue For
                 Dim dir As String = Path.Combine(Path.GetTempPath(), "tcic-test-" & Guid.NewGuid().ToString("N"))
                 Directory.CreateDirectory(dir)
-                Directory.SetCurrentDirectory(dir)
-                Try
-                    m.Invoke(Nothing, Nothing)
-                    passed += 1
-                    Console.WriteLine("PASS " & t.Name & "." & m.Name)
-                Catch ex As TargetInvocationException
-                    failed += 1
-                    Console.WriteLine("FAIL " & t.Name & "." & m.Name & ": " & ex.InnerException.ToString())
-                Finally
-                    Directory.SetCurrentDirectory(home)
-                End Try
+                Dim psi As New ProcessStartInfo("mono", """" & GetType(Runner).Assembly.Location & """ " & t.Name & "." & m.Name) With {
+                    .WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True}
+                Using p As Process = Process.Start(psi)
+                    Dim output As String = p.StandardOutput.ReadToEnd()
+                    If Not p.WaitForExit(180000) Then p.Kill()
+                    Console.Write(output)
+                    If p.ExitCode = 0 AndAlso output.Contains("PASS ") Then passed += 1 Else failed += 1
+                End Using
             Next
         Next
         Console.WriteLine(passed & " passed, " & failed & " failed")
         Return If(failed = 0, 0, 1)
+    End Function
+
+    Private Function RunOne(ByVal name As String) As Integer
+        Dim parts As String() = name.Split("."c)
+        Dim m As MethodInfo = GetType(Runner).Assembly.GetTypes().First(Function(t) t.Name = parts(0)).GetMethod(parts(1))
+        Try
+            m.Invoke(Nothing, Nothing)
+            Console.WriteLine("PASS " & name)
+            Return 0
+        Catch ex As TargetInvocationException
+            Console.WriteLine("FAIL " & name & ": " & ex.InnerException.ToString())
+            Return 1
+        Finally
+            StopHelpers()
+        End Try
     End Function
 End Module
 
