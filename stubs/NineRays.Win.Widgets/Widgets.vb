@@ -172,7 +172,7 @@ Namespace Global.NineRays.Win.Widgets
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             e.Graphics.Clear(Color.Black)
             Dim x As Integer = If(m_ScrollText, Width - m_Offset, 4)
-            TextRenderer.DrawText(e.Graphics, Text, Font, New Point(x, 4), Color.Lime)
+            TextRenderer.DrawText(e.Graphics, Text, Font, New Point(x, (Height - Font.Height) \ 2), Color.Lime)
             MyBase.OnPaint(e)
         End Sub
 
@@ -243,7 +243,7 @@ Namespace Global.NineRays.Win.Widgets
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             e.Graphics.Clear(m_FaceColor)
             Dim led As Color = If(m_Checked, ActiveLedColor, SystemColors.ControlDark)
-            Using b As New SolidBrush(If(Enabled, led, SystemColors.ControlLight))
+            Using b As New SolidBrush(led)
                 e.Graphics.FillEllipse(b, 4, 4, 8, 8)
             End Using
             TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
