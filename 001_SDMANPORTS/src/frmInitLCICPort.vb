@@ -586,6 +586,10 @@ GO_TO__Select_Port_Dialog:
                 chkManualPortSelection.CheckState = CheckState.Checked
                 Call ManualPortSelection(Selector_Board_canot_detect_automatically)
             Else
+                ' The selected port is the USB port that appeared since the disconnected listing.
+                For Each ConnectedPort As Integer In USB_PortsIn_Connected_Mode
+                    If ConnectedPort > 0 AndAlso Array.IndexOf(USB_PortsIn_Disconnected_Mode, ConnectedPort) < 0 Then Selected_Port = ConnectedPort
+                Next
                 gSelectedPort = Selected_Port
                 If gSelectedPort > 0 Then
                     USB_Selected_Port = gSelectedPort
@@ -614,13 +618,14 @@ GO_TO__Select_Port_Dialog:
         End If
     End Sub
     ''' <summary>
-    ''' PortName_p is not read. The result is whatever prefix Is_USB2COM stored last, so it depends
-    ''' on the order in which ports were classified.
+    ''' The prefix Is_USB2COM gave the port named in PortName_p, e.g. "USB port COM" for
+    ''' "USB Serial Port (COM7)".
     ''' </summary>
     Private Function GetPortName(ByVal PortName_p As String) As String
 
         Try
-            GetPortName = sShortPortNameLeftPart
+            Dim sNumber As String = PortName_p.Substring(PortName_p.IndexOf("(COM") + 4).TrimEnd(")"c)
+            GetPortName = PC_PortName(CInt(sNumber)).Substring(0, PC_PortName(CInt(sNumber)).Length - sNumber.Length)
 
         Catch ex As Exception
             DoStop()
