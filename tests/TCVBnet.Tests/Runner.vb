@@ -11,7 +11,8 @@ Module Runner
         For Each t As Type In GetType(Runner).Assembly.GetTypes()
             For Each m As MethodInfo In t.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
                 If Not m.Name.StartsWith("Test") Then Continue For
-                Dim dir As String = Path.Combine(Path.GetTempPath(), "tcic-test-" & Guid.NewGuid().ToString("N"))
+                ' A folder of its own around the working folder, for the files kept beside it (..\LastPortConfig.txt).
+                Dim dir As String = Path.Combine(Path.GetTempPath(), "tcic-test-" & Guid.NewGuid().ToString("N"), "work")
                 Directory.CreateDirectory(dir)
                 Dim psi As New ProcessStartInfo("mono", """" & GetType(Runner).Assembly.Location & """ " & t.Name & "." & m.Name) With {
                     .WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True}
