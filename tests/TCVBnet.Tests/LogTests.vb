@@ -1,0 +1,45 @@
+''' <summary>TCIC-MONITOR's readings log and graph windows.</summary>
+Module LogTests
+
+    Public Sub TestGroupLoggingWritesHeaderAndSamples()
+        Dim f As MDIGenForm = DemoMainWindow()
+        File.WriteAllLines("LastPath.txt", {Directory.GetCurrentDirectory() & "/"})
+        File.WriteAllLines("StartFile.txt", {"group", "log.txt"})
+        RunDemoLoop(f, 500)
+        CallPrivate(f, "TmrStartSave2File_Tick", Nothing, EventArgs.Empty)
+        RunDemoLoop(f, 1500)
+        File.WriteAllLines("StopFile.txt", {"stop"})
+        CallPrivate(f, "TmrStartSave2File_Tick", Nothing, EventArgs.Empty)
+        ' The port goes into the name; the file has its header, a caption per channel, the samples and the stop lines.
+        Dim lines As String() = File.ReadAllLines("log COM13.txt")
+        AssertEqual("Port: COM13", lines(0), "first header line")
+        AssertTrue(lines.Any(Function(l) l.StartsWith("CH#1 TC-J")), "caption line: " & String.Join("/", lines.Take(9)))
+        Dim samples As String() = lines.Where(Function(l) l.StartsWith("    22.3")).ToArray()
+        AssertTrue(samples.Length >= 5, samples.Length & " samples")
+        AssertEqual("  Open  ", samples(0).Split(Convert.ToChar(9))(2), "open channel 3")
+        AssertTrue(lines(lines.Length - 2).StartsWith("Stop date & time: "), "stop line")
+        AssertTrue(File.ReadAllText("SavedFiles.txt").Contains("Close COM13"), "saved files list")
+    End Sub
+
+    Public Sub TestReadingReachesTheGraph()
+        Dim f As MDIGenForm = DemoMainWindow()
+        CallPrivate(CurTCfrm(1), "btnShowGraph_Click", Nothing, EventArgs.Empty)
+        RunDemoLoop(f, 1500)
+        AssertTrue(CurGraph(1).TimeCounter > 5, "samples on the graph: " & CurGraph(1).TimeCounter)
+        AssertTrue(Not CurTCfrm(1).btnShowGraph.Enabled, "the graph button waits for the graph to close")
+        CurGraph(1).Close()
+        AssertTrue(CurTCfrm(1).btnShowGraph.Enabled, "the graph button again")
+    End Sub
+
+    Public Sub TestLogRules()
+        Dim f As MDIGenForm = DemoMainWindow()
+        Dim line As String = String.Join(vbTab, Enumerable.Repeat("   10.00", 8)) & vbTab
+        ' Channel 2 not in use, channel 5 open (codes: n for N/A, 10 + n for Open, 0 ends).
+        Dim codes As Byte() = {0, 2, 15, 0, 0, 0, 0, 0, 0}
+        Dim result As String = CallPrivate(f, "InsertNone", line, codes)
+        ' The line keeps its length after the prefix of four spaces (no date or time columns).
+        AssertEqual("       10.00|   N/A  |   10.00|   10.00|  Open  |   10.00", String.Join("|", result.Split(Convert.ToChar(9)).Take(6)), "fields")
+        AssertEqual(line.Length + 4, result.Length, "length")
+        AssertTrue(Text.RegularExpressions.Regex.IsMatch(GetAutoDateTimeMame(), "^\d{1,2}_[A-Z][a-z]{2}_\d{4}_\d\d_\d\d_\d\d$"), GetAutoDateTimeMame())
+    End Sub
+End Module
