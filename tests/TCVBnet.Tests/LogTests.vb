@@ -8,6 +8,9 @@ Module LogTests
         RunDemoLoop(f, 500)
         CallPrivate(f, "TmrStartSave2File_Tick", Nothing, EventArgs.Empty)
         RunDemoLoop(f, 1500)
+        ' New card settings while logging put a new caption into the file before the next sample.
+        UpDate_After_Card_Settings = True
+        RunDemoLoop(f, 1500)
         File.WriteAllLines("StopFile.txt", {"stop"})
         CallPrivate(f, "TmrStartSave2File_Tick", Nothing, EventArgs.Empty)
         ' The port goes into the name; the file has its header, a caption per channel, the samples and the stop lines.
@@ -18,6 +21,7 @@ Module LogTests
         AssertTrue(samples.Length >= 5, samples.Length & " samples")
         AssertEqual("  Open  ", samples(0).Split(Convert.ToChar(9))(2), "open channel 3")
         AssertTrue(lines(lines.Length - 2).StartsWith("Stop date & time: "), "stop line")
+        AssertEqual(2, lines.Count(Function(l) l = "Port: COM13"), "captions")
         AssertTrue(File.ReadAllText("SavedFiles.txt").Contains("Close COM13"), "saved files list")
     End Sub
 
