@@ -78,6 +78,9 @@ Here:
                         Do_swtOutputs_refresh()
                     End If
 
+                    ' Pending events, such as a setup form queuing its own command, are handled
+                    ' before the command and its reply length are taken for this cycle.
+                    System.Windows.Forms.Application.DoEvents()
                     ' The command for this cycle is captured here. curSentString may change later
                     ' in the cycle, and the dispatch below goes by curSentString, not by this
                     ' copy.
@@ -92,7 +95,6 @@ Here:
                     ' cases set it for the next command.
                     GlobalObjects.iLenTstr = GlobalObjects.GetReturnStringLength(Send2CardString)
                     sbpMessage.Text = "Cycle Counter: " & Counter
-                    System.Windows.Forms.Application.DoEvents()
 
                     Tstr = Send2CardString
 
