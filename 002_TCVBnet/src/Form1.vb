@@ -28,12 +28,14 @@ Public Class Form1
 	Public y1Cancel1L As Int32 = 275
 	Public y2Cancel2L As Int32 = 302
 	''' <summary>
-	''' This runs on every close path, so frmSetup is closed and the flag cleared even when Click
-	''' already did it.
+	''' This runs on every close path and clears the flag. frmSetup is closed here only while the flag
+	''' is set: FrmSetPoint_Closed clears it before closing this form, so frmSetup is not closed again
+	''' from inside its own Closed event.
 	''' </summary>
 	Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+		Dim SetupStillOpen As Boolean = Trans_FormOpened_Flag
 		Trans_FormOpened_Flag = False
-		frmSetup.Close()
+		If SetupStillOpen Then frmSetup.Close()
 		If FinalExit2 = True Then
 			MDIGenForm.DefInstance.Close()
 		End If
@@ -75,8 +77,8 @@ Public Class Form1
 				If frmSetup.LoadFromLib_Flag Then
 					If frmSetup.btnSaveConfig.Enabled = True Then
 						Save2Library_Flag = True
+						' The flag stays set, so the overlay closes with frmSetup when the save ends.
 						frmSetup.Save2CardAllSetings()
-						Trans_FormOpened_Flag = False
 					End If
 					' Once LoadFromLib_Flag is set, this returns even when saving is disabled, so
 					' the Cancel test is never reached.

@@ -789,11 +789,11 @@ Partial Public Class FrmSetPoint
     Private Sub FrmSetPoint_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
 
 
-        ' The overlay is closed with this form and the flag is cleared, so GotFocus does not show
-        ' it again.
+        ' The overlay is closed with this form. The flag is cleared first, so GotFocus does not show
+        ' it again and the overlay's Closing does not close this form a second time.
         If Trans_FormOpened_Flag Then
-            frmTransp.Close()
             Trans_FormOpened_Flag = False
+            frmTransp.Close()
         End If
         GlobalStop = False
         MDIGenForm.DefInstance.RestoreMemuLoadLibStartSave()

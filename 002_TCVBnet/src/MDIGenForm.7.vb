@@ -172,10 +172,8 @@ Partial Public Class MDIGenForm
         End If
 
         RememberGraphLocattion()
-        MDIGenForm.DefInstance.ShowInTaskbar = False
 
         BeforeSetup(MenuAllSettings)
-        MDIGenForm.DefInstance.ShowInTaskbar = False
         CreateAllSetpointForm(frmSetup)
 
         AfterSetup()

@@ -4,10 +4,8 @@ Partial Public Class MDIGenForm
     Private Sub MenuLoadLib__Click_Old_Old()
         MenuLoadLib.Enabled = False
         curSentString = curSentString
-        DefInstance.ShowInTaskbar = False
         BeforeSetup(MenuAllSettings)
         frmSetup.Hide()
-        DefInstance.ShowInTaskbar = False
         CreateAllSetpointForm(frmSetup)
         AfterSetup()
         frmSetup.LoadFromLib_Flag = True
