@@ -77,8 +77,8 @@ Public Class Form1
 				If frmSetup.LoadFromLib_Flag Then
 					If frmSetup.btnSaveConfig.Enabled = True Then
 						Save2Library_Flag = True
-						' The flag stays set, so the overlay closes with frmSetup when the save ends.
 						frmSetup.Save2CardAllSetings()
+						Trans_FormOpened_Flag = False
 					End If
 					' Once LoadFromLib_Flag is set, this returns even when saving is disabled, so
 					' the Cancel test is never reached.

@@ -197,7 +197,8 @@ Partial Public Class FrmSetPoint
             ' before loading, while the form controls keep the library values.
             RestoreCardSettingForInvalidStructure()
 
-            MDIGenForm.DefInstance.RestoreMemuLoadLibStartSave()
+            ' The menus stay disabled while the loaded settings are shown, so their save runs the
+            ' setup form's branch in GetTemperature, which ends by closing the overlay and this form.
 
             ' The restore above set gsFilterLevel to the backup filter. This puts the library's
             ' filter level back, so it is the only module value that keeps what was loaded.

@@ -109,12 +109,14 @@ Here:
                     System.Threading.Thread.Sleep(ciCurTimeMSSize2)
 
                     ' An address request queues ":a" and then "z", clears its flag so it runs
-                    ' once, and restarts the cycle without reading a reply.
+                    ' once, and restarts the cycle. ":a" went out as "<" (GetReturnStringLength);
+                    ' its data line is dropped, or the read for "z" would take its first byte.
                     If GlobalObjects.CardAddress_Form Then
                         GlobalObjects.curSentString = ":a"
                         GlobalObjects.MySleep(150)
                         GlobalObjects.curSentString = "z"
                         GlobalObjects.MySleep(150)
+                        m_CommPort.ClearInputBuffer()
                         GlobalObjects.CardAddress_Form = False
                         GoTo Here
                     End If
