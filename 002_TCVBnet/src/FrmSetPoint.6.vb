@@ -326,14 +326,6 @@ Partial Public Class FrmSetPoint
 
                 System.IO.File.Delete(strPathFileNameToDelete)
 
-                ' 06/28/2007
-                If File.Exists(strPathFileNameToDelete) Then
-                Else
-                    ' Added ON 06/26/07
-                    Trans_FormOpened_Flag = False
-                    ' END ADDED ON 06/26/07
-                    Me.Close()
-                End If
                 MDIGenForm.DefInstance.ReadCardPrameters()
 
                 strPathFileNameToDelete = ""
@@ -341,9 +333,8 @@ Partial Public Class FrmSetPoint
 
             End If
         End If
-        '06/26/07
-        Trans_FormOpened_Flag = False
-        '06/26/07
+        ' The form is closed once, after its caption is set; FrmSetPoint_Closed closes the overlay
+        ' while Trans_FormOpened_Flag is still set.
         Me.Close()
 
     End Sub
