@@ -175,6 +175,9 @@ Partial Public Class MDIGenForm
 
         BeforeSetup(MenuAllSettings)
         CreateAllSetpointForm(frmSetup)
+        ' Its card settings are saved on the card, as the Setpoints form's are; the button text
+        ' selects that path in btnSaveConfig_Click_1.
+        frmSetup.btnSaveConfig.Text = "&Save on Card && Exit"
 
         AfterSetup()
         SetParam4ScreenResolusion()

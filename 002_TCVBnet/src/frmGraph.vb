@@ -105,13 +105,14 @@ Public Class frmGraph
 
 	''' <summary>
 	''' Tag is the channel index. This re-enables that channel's show-graph button and clears
-	''' its exists flag.
+	''' its exists and opened flags, so the setup forms no longer move this graph.
 	''' </summary>
 	Private Sub frmGraph_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
 		With Me
 			Dim Ind As Short = Me.Tag
 			CurTCfrm(Ind).btnShowGraph.Enabled = True
 			GraphFormExistsFlag(Ind) = False
+			GraphFormIsOpened(Ind) = False
 		End With
 	End Sub
 
