@@ -1,18 +1,33 @@
 ''' <summary>TCIC-MONITOR's Setup and Library menus, run against the card stand-in.</summary>
 Module SetupTests
+    Private ReadOnly Steps As New List(Of Func(Of MDIGenForm, Boolean))
+    Private StepIndex As Integer
 
     ''' <summary>
     ''' Starts the program on the card at COM{port} and, once it polls, runs the steps in turn: each is called
-    ''' between polling cycles until it returns True. The loop stops after the last step.
+    ''' between polling cycles until it returns True. The loop stops after the last step; message boxes get answer.
     ''' </summary>
-    Function RunSteps(ByVal port As Integer, ByVal ParamArray steps() As Func(Of MDIGenForm, Boolean)) As MDIGenForm
-        Dim i As Integer = 0
-        Return StartOnCard(port, DialogResult.OK,
+    Function RunSteps(ByVal port As Integer, ByVal answer As DialogResult, ByVal ParamArray more() As Func(Of MDIGenForm, Boolean)) As MDIGenForm
+        Steps.AddRange(more)
+        Return StartOnCard(port, answer,
             Function(m)
                 If m.Counter < 5 Then Return False
-                If i < steps.Length AndAlso steps(i)(m) Then i += 1
-                Return i = steps.Length
+                If StepIndex < Steps.Count AndAlso Steps(StepIndex)(m) Then StepIndex += 1
+                Return StepIndex = Steps.Count
             End Function)
+    End Function
+
+    ''' <summary>Runs the polling loop again for more steps.</summary>
+    Sub RunMore(ByVal f As MDIGenForm, ByVal ParamArray more() As Func(Of MDIGenForm, Boolean))
+        Steps.AddRange(more)
+        SetField(f, "m_StartStopFlag", True)
+        CallPrivate(f, "GetTemperature", True)
+    End Sub
+
+    ''' <summary>The limits of the input types, as the program's start sets them.</summary>
+    Function InitConsts(ByVal m As MDIGenForm) As Boolean
+        CallPrivate(m, "Init_Consts")
+        Return True
     End Function
 
     ''' <summary>Opens a setup menu as the user does; the form reads the card when it is activated.</summary>
@@ -36,7 +51,7 @@ Module SetupTests
     Public Sub TestCardAddressShowsAndChangesTheCardsAddress()
         StartCard(6)
         Dim shown As New List(Of String)
-        RunSteps(6,
+        RunSteps(6, DialogResult.OK,
             AddressOf SetupAddressForm,
             Function(m) ShownAddress(shown),
             Function(m)
@@ -62,4 +77,56 @@ Module SetupTests
         shown.Add(frmSetup.cbxAddresColl.Text)
         Return True
     End Function
+
+    Public Sub TestSetpointsAreCheckedThenSavedOnTheCard()
+        StartCard(6)
+        CardCommand(6, ":a", "MJMMMMMMMC" & vbCr) ' channel 1 TC-J: setpoints within -210..1200 degrees C
+        Dim f As MDIGenForm = RunSteps(6, DialogResult.OK, AddressOf InitConsts, OpenMenu("MenuSetConfig_Click"), AddressOf Filled)
+        frmSetup.cbxOutputMode(1).Text = "SP-Auto"
+        ' No number, outside the input type's limits, and On equal to Off: each marks its box and is refused.
+        For Each values As String() In {New String() {"abc", "20"}, New String() {"1300", "20"}, New String() {"20", "20"}}
+            frmSetup.txtSP_OnMax(1).Text = values(0)
+            frmSetup.txtSP_OffMin(1).Text = values(1)
+            AssertTrue(Not frmSetup.SetPointGlobalTest(), "setpoints " & String.Join("/", values) & " accepted")
+            AssertEqual(Drawing.Color.Yellow, frmSetup.txtSP_OnMax(1).BackColor, "On box of " & String.Join("/", values))
+        Next
+        frmSetup.txtSP_OnMax(1).Text = "30"
+        frmSetup.txtSP_OffMin(1).Text = "20"
+        RunMore(f, Function(m)
+                       frmSetup.btnSaveConfig_Click_1(Nothing, EventArgs.Empty)
+                       Return True
+                   End Function, AddressOf SetupClosed)
+        AssertTrue(CardCommand(6, ":a", "n").StartsWith("SMMMMMMM"), "output modes on the card")
+        Dim onOff As String = CardCommand(6, ":a", "S", "s")
+        AssertEqual("30.0|20.0", CSng(onOff.Substring(0, 8)).ToString("0.0") & "|" & CSng(onOff.Substring(72, 8)).ToString("0.0"), "setpoints on the card")
+        AssertTrue(CurTCfrm(1).mtrxSPstate.Text.Contains("SP-Auto"), "channel 1 shows " & CurTCfrm(1).mtrxSPstate.Text)
+    End Sub
+
+    Public Sub TestAllSettingsReachTheCardAndConfig()
+        StartCard(6)
+        RunSteps(6, DialogResult.OK, AddressOf InitConsts, OpenMenu("MenuAllSettings_Click"), AddressOf Filled,
+            Function(m)
+                frmSetup.CBTypeTC(2).Text = "TC-K"
+                frmSetup.cbCJTCF.Text = Chr(176) & "F"
+                frmSetup.txtChannelName(2).Text = "Kiln"
+                frmSetup.btnSaveConfig_Click_1(Nothing, EventArgs.Empty)
+                Return True
+            End Function,
+            AddressOf SetupClosed)
+        AssertTrue(CardCommand(6, ":a", "m").StartsWith("MKMMMMMMF"), "input types and unit on the card")
+        AssertTrue(File.ReadAllText("Config.txt").Contains("Kiln, TC-K,"), "Config.txt: " & File.ReadAllText("Config.txt"))
+        AssertTrue(CurTCfrm(2).lblDviceType.Text.EndsWith("TC-K"), "channel 2: " & CurTCfrm(2).lblDviceType.Text)
+    End Sub
+
+    Public Sub TestCalibrationChangeReachesTheCard()
+        StartCard(6)
+        RunSteps(6, DialogResult.OK, OpenMenu("MenuCalibration_Click"), AddressOf Filled,
+            Function(m)
+                frmSetup.txtCalibration.Text = "1.2510"
+                CallPrivate(frmSetup, "btnCalibration_Click", Nothing, EventArgs.Empty)
+                Return True
+            End Function,
+            AddressOf SetupClosed)
+        AssertTrue(CardCommand(6, ":a", "r").StartsWith("1.251"), "calibration on the card")
+    End Sub
 End Module
