@@ -2,6 +2,7 @@
 Module SetupTests
     Private ReadOnly Steps As New List(Of Func(Of MDIGenForm, Boolean))
     Private StepIndex As Integer
+    Private InStep As Boolean
 
     ''' <summary>
     ''' Starts the program on the card at COM{port} and, once it polls, runs the steps in turn: each is called
@@ -11,8 +12,11 @@ Module SetupTests
         Steps.AddRange(more)
         Return StartOnCard(port, answer,
             Function(m)
-                If m.Counter < 5 Then Return False
+                ' A step that waits in a dialog lets this timer tick again; that tick does nothing.
+                If m.Counter < 5 Or InStep Then Return False
+                InStep = True
                 If StepIndex < Steps.Count AndAlso Steps(StepIndex)(m) Then StepIndex += 1
+                InStep = False
                 Return StepIndex = Steps.Count
             End Function)
     End Function
@@ -128,5 +132,66 @@ Module SetupTests
             End Function,
             AddressOf SetupClosed)
         AssertTrue(CardCommand(6, ":a", "r").StartsWith("1.251"), "calibration on the card")
+    End Sub
+
+    ''' <summary>Answers the dialog whose title starts with title (an input box, a file dialog or a message box) with text and its button.</summary>
+    Sub AnswerDialog(ByVal title As String, ByVal text As String, ByVal button As String)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick,
+            Sub()
+                For Each open As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                    If Not open.Visible OrElse Not open.Text.StartsWith(title) Then Continue For
+                    t.Stop()
+                    Dim all As New List(Of Control)
+                    Dim add As Action(Of Control) = Sub(c)
+                                                        all.Add(c)
+                                                        For Each child As Control In c.Controls : add(child) : Next
+                                                    End Sub
+                    add(open)
+                    If text IsNot Nothing Then all.First(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)).Text = text
+                    CType(all.First(Function(c) TypeOf c Is Button AndAlso c.Text.Replace("&", "") = button), Button).PerformClick()
+                Next
+            End Sub
+        t.Start()
+    End Sub
+
+    Function MenuStep(ByVal handler As String) As Func(Of MDIGenForm, Boolean)
+        Return Function(m)
+                   CallPrivate(m, handler, Nothing, EventArgs.Empty)
+                   Return True
+               End Function
+    End Function
+
+    Public Sub TestLibrarySaveLoadAndDelete()
+        StartCard(6)
+        Directory.CreateDirectory("TCIC_Lib")
+        AnswerDialog("Saving Card- & TCIC-Monitor Settings into Library", "lib1.txt", "OK")
+        Dim f As MDIGenForm = RunSteps(6, DialogResult.Yes, AddressOf InitConsts, OpenMenu("MenuSaveLib_Click"), AddressOf SetupClosed)
+        Dim lines As String() = File.ReadAllLines(Path.Combine("TCIC_Lib", "lib1.txt"))
+        AssertEqual("TCIC-Lib File", lines(0), "header")
+        AssertEqual("2, Channel Name 2, mV, M, 0.0, 0.0, 0, 100", lines(6), "channel 2")
+        ' A copy with channel 2 changed is loaded and saved: the card and Config.txt get its settings.
+        lines(6) = "2, Kiln, TC-K, M, 0.0, 0.0, 0, 300"
+        File.WriteAllLines(Path.Combine("TCIC_Lib", "lib2.txt"), lines)
+        AnswerDialog("Select TCIC Library File", "lib2.txt", "Open")
+        RunMore(f, MenuStep("MenuLoadLib_Click"),
+            Function(m)
+                ' The user clicks Save on the overlay Form1, which lies over the settings form.
+                SetField(frmTransp, "m_X", frmTransp.x1Save2L + 1)
+                SetField(frmTransp, "m_Y", frmTransp.y1Save2L + 1)
+                CallPrivate(frmTransp, "Form1_Click", Nothing, EventArgs.Empty)
+                Return True
+            End Function,
+            AddressOf SetupClosed)
+        AssertTrue(frmTransp.IsDisposed, "the overlay is closed")
+        Dim types As String = CardCommand(6, ":a", "m")
+        AssertTrue(types.StartsWith("MKMMMMMMC"), "input types on the card: " & types & " Config.txt: " & File.ReadAllText("Config.txt"))
+        AssertTrue(File.ReadAllText("Config.txt").Contains("Kiln, TC-K, 0, 300"), "Config.txt: " & File.ReadAllText("Config.txt"))
+        ' Delete asks (answered Yes) and deletes the chosen file.
+        AnswerDialog("Select TCIC Library File", "lib1.txt", "Open")
+        AnswerDialog("Attention!!!", Nothing, "Yes")
+        RunMore(f, MenuStep("MenuDelete_Click"), AddressOf SetupClosed)
+        AssertTrue(Not File.Exists(Path.Combine("TCIC_Lib", "lib1.txt")), "lib1.txt deleted")
+        AssertTrue(frmTransp.IsDisposed And f.MenuSetup.Enabled, "overlay closed, menus back")
     End Sub
 End Module
