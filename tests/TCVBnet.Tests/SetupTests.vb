@@ -141,15 +141,18 @@ Module SetupTests
             Sub()
                 For Each open As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                     If Not open.Visible OrElse Not open.Text.StartsWith(title) Then Continue For
-                    t.Stop()
                     Dim all As New List(Of Control)
                     Dim add As Action(Of Control) = Sub(c)
                                                         all.Add(c)
                                                         For Each child As Control In c.Controls : add(child) : Next
                                                     End Sub
                     add(open)
+                    Dim target As Control = all.FirstOrDefault(Function(c) TypeOf c Is Button AndAlso c.Text.Replace("&", "") = button)
+                    If target Is Nothing Then Continue For
+                    t.Stop()
                     If text IsNot Nothing Then all.First(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)).Text = text
-                    CType(all.First(Function(c) TypeOf c Is Button AndAlso c.Text.Replace("&", "") = button), Button).PerformClick()
+                    CType(target, Button).PerformClick()
+                    Exit For
                 Next
             End Sub
         t.Start()
@@ -193,5 +196,54 @@ Module SetupTests
         RunMore(f, MenuStep("MenuDelete_Click"), AddressOf SetupClosed)
         AssertTrue(Not File.Exists(Path.Combine("TCIC_Lib", "lib1.txt")), "lib1.txt deleted")
         AssertTrue(frmTransp.IsDisposed And f.MenuSetup.Enabled, "overlay closed, menus back")
+    End Sub
+
+    Public Sub TestInputSettingsWriteConfigThatTheNextStartReads()
+        StartCard(6)
+        Dim f As MDIGenForm = RunSteps(6, DialogResult.OK, AddressOf InitConsts, OpenMenu("MenuInputSettings_Click"), AddressOf Filled)
+        ' Min not below Max, a limit that is no number, a manual rate above 1000: each is refused.
+        frmSetup.txtChannelName(1).Text = "Oven"
+        frmSetup.TxtLoTemp(1).Text = "300"
+        frmSetup.TxtHiTemp(1).Text = "200"
+        AssertTrue(Not CallPrivate(frmSetup, "TestMinMaxTempF"), "min above max accepted")
+        frmSetup.TxtLoTemp(1).Text = "1,5"
+        AssertTrue(Not CallPrivate(frmSetup, "TestMinMaxTempF"), "a limit with a comma accepted")
+        frmSetup.TxtLoTemp(1).Text = "0"
+        frmSetup.rdbSampRManual.Checked = True
+        frmSetup.txtSamplingRate.Text = "2000"
+        AssertTrue(Not CallPrivate(frmSetup, "TestMinMaxTempF"), "manual rate 2000 accepted")
+        frmSetup.txtSamplingRate.Text = "2"
+        frmSetup.cbxFilter.Text = "16"
+        frmSetup.btnSaveConfig_Click_1(Nothing, EventArgs.Empty)
+        AssertTrue(frmSetup.IsDisposed, "the form closes")
+        AssertTrue(f.sbpSamplingRate.Text.Contains("2.0"), "status bar: " & f.sbpSamplingRate.Text)
+        ' The next start reads them back.
+        ChanName(1) = ""
+        MaxTemp(1) = ""
+        gsFilterLevel = ""
+        LoadConfigFile()
+        AssertEqual("Oven|200|16|2000", ChanName(1) & "|" & MaxTemp(1) & "|" & gsFilterLevel & "|" & MdlGraphEDG.m_SampleInterval_in_ms222, "read back")
+    End Sub
+
+    Public Sub TestLibraryFilesOfWrongStructure()
+        StartCard(6)
+        Directory.CreateDirectory("TCIC_Lib")
+        Dim lines As New List(Of String) From {"TCIC-Lib File", "SamplingRate: ,0.5", "TCIC-Monitor Filter, 64", "Card Filter, Std", "Degree Unit:, " & Chr(176) & "C"}
+        For i As Integer = 1 To 8 : lines.Add(i & ", Channel " & i & ", mV, M, 0.0, 0.0, 0, 100") : Next
+        lines.AddRange({"RefCalibration: ,1.250000", "Made in Example Labs"})
+        lines(7) = "3, Channel 3, mV, M, hot, 0.0, 0, 100"
+        File.WriteAllLines(Path.Combine("TCIC_Lib", "setpoint.txt"), lines)
+        File.WriteAllLines(Path.Combine("TCIC_Lib", "header.txt"), {"TCIC Library", "SamplingRate: ,0.5"})
+        ' A wrong first line: asked whether to delete the file (Yes). A setpoint that is no number: only told.
+        AnswerDialog("Select TCIC Library File", "header.txt", "Open")
+        AnswerDialog("Attention!!!", Nothing, "Yes")
+        Dim f As MDIGenForm = RunSteps(6, DialogResult.Yes, AddressOf InitConsts, MenuStep("MenuLoadLib_Click"), AddressOf SetupClosed)
+        AssertTrue(Not File.Exists(Path.Combine("TCIC_Lib", "header.txt")), "header.txt deleted")
+        AnswerDialog("Select TCIC Library File", "setpoint.txt", "Open")
+        AnswerDialog("Attention!!!", Nothing, "OK")
+        AnswerDialog("Attention!!!", Nothing, "Yes") ' settings have changed: quit anyway
+        RunMore(f, MenuStep("MenuLoadLib_Click"), AddressOf SetupClosed)
+        AssertTrue(File.Exists(Path.Combine("TCIC_Lib", "setpoint.txt")), "setpoint.txt kept")
+        AssertTrue(f.MenuLibrary.Enabled And f.MenuSetup.Enabled, "menus back")
     End Sub
 End Module
