@@ -246,4 +246,26 @@ Module SetupTests
         AssertTrue(File.Exists(Path.Combine("TCIC_Lib", "setpoint.txt")), "setpoint.txt kept")
         AssertTrue(f.MenuLibrary.Enabled And f.MenuSetup.Enabled, "menus back")
     End Sub
+
+    Public Sub TestFastSavingSendsOnlyChangesInSlotOrder()
+        StartCard(6)
+        CardCommand(6, ":a", "MJMMMMMMMC" & vbCr)
+        RunSteps(6, DialogResult.OK, AddressOf InitConsts, OpenMenu("MenuAllSettings_Click"), AddressOf Filled)
+        ' Setpoint limits follow the unit: 1300 is above TC-J's 1200 degrees C, but within its 2000 degrees F.
+        frmSetup.cbxOutputMode(1).Text = "SP-Auto"
+        frmSetup.txtSP_OnMax(1).Text = "1300"
+        frmSetup.txtSP_OffMin(1).Text = "20"
+        AssertTrue(Not frmSetup.SetPointGlobalTest(), "1300 degrees C accepted")
+        frmSetup.cbCJTCF.Text = Chr(176) & "F"
+        AssertTrue(frmSetup.SetPointGlobalTest(), "1300 degrees F refused")
+        ' Off setpoint (slot 1), on setpoint (slot 11), types with the unit (slot 9) and modes (slot 19) changed:
+        ' they go out one after another in slot order, each when the card has confirmed the one before.
+        Dim sent As New List(Of String)
+        frmSetup.Init_Fast_Saving_On_Card()
+        For Each slot As Byte In {1, 9, 11, 19}
+            sent.Add(curSentString.Replace(vbCr, ""))
+            frmSetup.Do_Next_Fast_Saving_On_Card(slot)
+        Next
+        AssertEqual("$a20|MJMMMMMMMF|$A1300|NSMMMMMMM|<", String.Join("|", sent) & "|" & curSentString, "commands")
+    End Sub
 End Module
