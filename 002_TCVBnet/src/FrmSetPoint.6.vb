@@ -48,7 +48,9 @@ Partial Public Class FrmSetPoint
 
 
                 ' The current controls are backed up before the file is read, so a failed or
-                ' rejected load can be rolled back.
+                ' rejected load can be rolled back. The card's types, modes and setpoints are put
+                ' in them first, as this form is not filled from the card.
+                SendVarToSetupForm()
                 SaveCardSetting4CanselCase()
 
                 FileNum = FreeFile()

@@ -226,7 +226,7 @@ Module SetupTests
     End Sub
 
     Public Sub TestLibraryFilesOfWrongStructure()
-        StartCard(6)
+        StartCard(6, "--readings", "21.5,150,open,24,25,26,27,28")
         Directory.CreateDirectory("TCIC_Lib")
         Dim lines As New List(Of String) From {"TCIC-Lib File", "SamplingRate: ,0.5", "TCIC-Monitor Filter, 64", "Card Filter, Std", "Degree Unit:, " & Chr(176) & "C"}
         For i As Integer = 1 To 8 : lines.Add(i & ", Channel " & i & ", mV, M, 0.0, 0.0, 0, 100") : Next
@@ -245,6 +245,10 @@ Module SetupTests
         RunMore(f, MenuStep("MenuLoadLib_Click"), AddressOf SetupClosed)
         AssertTrue(File.Exists(Path.Combine("TCIC_Lib", "setpoint.txt")), "setpoint.txt kept")
         AssertTrue(f.MenuLibrary.Enabled And f.MenuSetup.Enabled, "menus back")
+        Dim until As Integer = f.Counter + 20
+        RunMore(f, Function(m) m.Counter > until)
+        ' The settings from before the load are back: channel 1 is still read in mV, to three decimals.
+        AssertTrue(TC_TypeStr(1) = "mV" And CurTCfrm(1).LbLDegrees.Text Like "21.###", "channel 1 after the failed loads: " & TC_TypeStr(1) & " " & CurTCfrm(1).LbLDegrees.Text)
     End Sub
 
     Public Sub TestFastSavingSendsOnlyChangesInSlotOrder()
