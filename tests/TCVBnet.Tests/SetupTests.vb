@@ -217,6 +217,10 @@ Module SetupTests
         frmSetup.btnSaveConfig_Click_1(Nothing, EventArgs.Empty)
         AssertTrue(frmSetup.IsDisposed, "the form closes")
         AssertTrue(f.sbpSamplingRate.Text.Contains("2.0"), "status bar: " & f.sbpSamplingRate.Text)
+        Dim until As Integer = f.Counter + 5
+        RunMore(f, Function(m) m.Counter > until)
+        ' The meter's scale is widened around the new limits 0..200 (SetMeterScaleParam).
+        AssertEqual("Oven|225", CurTCfrm(1).GrBxChannelName.Text & "|" & CurTCfrm(1).MtrTemp.Maximum, "channel 1 window")
         ' The next start reads them back.
         ChanName(1) = ""
         MaxTemp(1) = ""
