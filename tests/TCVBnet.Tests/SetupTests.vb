@@ -37,7 +37,7 @@ Module SetupTests
     ''' <summary>Opens a setup menu as the user does; the form reads the card when it is activated.</summary>
     Function OpenMenu(ByVal handler As String) As Func(Of MDIGenForm, Boolean)
         Return Function(m)
-                   CallPrivate(m, handler, Nothing, EventArgs.Empty)
+                   MenuStep(handler)(m)
                    CallPrivate(frmSetup, "FrmSetPoint_Activated", Nothing, EventArgs.Empty)
                    Return True
                End Function
@@ -56,7 +56,7 @@ Module SetupTests
         StartCard(6)
         Dim shown As New List(Of String)
         RunSteps(6, DialogResult.OK,
-            AddressOf SetupAddressForm,
+            MenuStep("MenuCardAddress_Click"),
             Function(m) ShownAddress(shown),
             Function(m)
                 frmSetup.cbxAddresColl.Text = "c"
@@ -64,17 +64,12 @@ Module SetupTests
                 Return True
             End Function,
             AddressOf SetupClosed,
-            AddressOf SetupAddressForm,
+            MenuStep("MenuCardAddress_Click"),
             Function(m) ShownAddress(shown))
         ' The address is read after the data line of the "<" that went out for ":a" has been dropped.
         AssertEqual("a,c", String.Join(",", shown), "addresses shown")
         AssertEqual("c", CardCommand(6, ":c", "z"), "the card's address")
     End Sub
-
-    Private Function SetupAddressForm(ByVal m As MDIGenForm) As Boolean
-        CallPrivate(m, "MenuCardAddress_Click", Nothing, EventArgs.Empty)
-        Return True
-    End Function
 
     Private Function ShownAddress(ByVal shown As List(Of String)) As Boolean
         If frmSetup.cbxAddresColl.Text = "" Then Return False
