@@ -430,6 +430,10 @@ Partial Public Class MDIGenForm
                 AutoFileName = LineInput(iFnum)
                 FileClose(iFnum)
                 StartSave2FileInGroup_Flag = True
+                StartDateTime = GetTickCount_Ext()
+                LogFileCounter = 0
+                Time_MS_Prev = 0
+                Time_MS_Curr = 0
                 StartSave2File()
                 StopSave2FileInGroup_Flag = False
             End If
@@ -438,6 +442,8 @@ Partial Public Class MDIGenForm
             If Not StopSave2FileInGroup_Flag Then
                 StopSave2FileInGroup_Flag = True
                 StopSave2File()
+                StartDateTime = 0
+                Do_Show_DateTime_Enabled(True)
                 StartSave2FileInGroup_Flag = False
             End If
         End If

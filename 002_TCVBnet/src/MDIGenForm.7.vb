@@ -137,7 +137,7 @@ Partial Public Class MDIGenForm
                 mFileName = System.IO.Directory.GetCurrentDirectory & "\LastPath.txt"
                 Last_FileNum = FreeFile()
                 FileOpen(Last_FileNum, mFileName, OpenMode.Output)
-                WriteLine(Last_FileNum, LastPath)
+                PrintLine(Last_FileNum, LastPath)
                 FileClose(Last_FileNum)
                 ' NewFileDefined is set only when the dialog returns OK.
                 NewFileDefined = True

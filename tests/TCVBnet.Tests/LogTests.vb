@@ -3,7 +3,12 @@ Module LogTests
 
     Public Sub TestGroupLoggingWritesHeaderAndSamples()
         Dim f As MDIGenForm = DemoMainWindow()
-        File.WriteAllLines("LastPath.txt", {Directory.GetCurrentDirectory() & "/"})
+        ' A log started and stopped with the button first: its dialog writes LastPath.txt, which the group start reads.
+        f.chkShowTimeMS4eR.Checked = True
+        AnswerDialog("Select File Name", "first.txt", "Save")
+        CallPrivate(f, "btnStartSave2file_Click_1", Nothing, EventArgs.Empty)
+        RunDemoLoop(f, 1500)
+        CallPrivate(f, "btnStartSave2file_Click_1", Nothing, EventArgs.Empty)
         File.WriteAllLines("StartFile.txt", {"group", "log.txt"})
         RunDemoLoop(f, 500)
         CallPrivate(f, "TmrStartSave2File_Tick", Nothing, EventArgs.Empty)
@@ -16,13 +21,16 @@ Module LogTests
         ' The port goes into the name; the file has its header, a caption per channel, the samples and the stop lines.
         Dim lines As String() = File.ReadAllLines("log COM13.txt")
         AssertEqual("Port: COM13", lines(0), "first header line")
-        AssertTrue(lines.Any(Function(l) l.StartsWith("CH#1 TC-J")), "caption line: " & String.Join("/", lines.Take(9)))
-        Dim samples As String() = lines.Where(Function(l) l.StartsWith("    22.3")).ToArray()
+        AssertTrue(lines.Any(Function(l) l.Contains("CH#1 TC-J")), "caption line: " & String.Join("/", lines.Take(9)))
+        Dim samples As String() = lines.Where(Function(l) l.Contains(Convert.ToChar(9) & "  22.3")).ToArray()
         AssertTrue(samples.Length >= 5, samples.Length & " samples")
-        AssertEqual("  Open  ", samples(0).Split(Convert.ToChar(9))(2), "open channel 3")
+        ' The Timer column starts again near 0.
+        AssertTrue(CInt(samples(0).Split(Convert.ToChar(9))(0)) < 1000, "first time stamp: " & samples(0))
+        AssertEqual("  Open  ", samples(0).Split(Convert.ToChar(9))(3), "open channel 3")
         AssertTrue(lines(lines.Length - 2).StartsWith("Stop date & time: "), "stop line")
         AssertEqual(2, lines.Count(Function(l) l = "Port: COM13"), "captions")
         AssertTrue(File.ReadAllText("SavedFiles.txt").Contains("Close COM13"), "saved files list")
+        AssertTrue(f.chkShowDateTime4eR.Enabled And f.chkShowTimeMS4eR.Enabled, "the column boxes after the stop")
     End Sub
 
     Public Sub TestReadingReachesTheGraph()
