@@ -202,9 +202,10 @@ Partial Public Class FrmSetPoint
             ' The menus stay disabled while the loaded settings are shown, so their save runs the
             ' setup form's branch in GetTemperature, which ends by closing the overlay and this form.
 
-            ' The restore above set gsFilterLevel to the backup filter. This puts the library's
-            ' filter level back, so it is the only module value that keeps what was loaded.
+            ' The restore above set gsFilterLevel to the backup filter and the unit box to the backup
+            ' unit. This puts the library's filter level and unit back.
             gsFilterLevel = dDeafultRate
+            Me.cbCJTCF.Text = strColdJuncTempCF
 
 
             Return True

@@ -168,8 +168,9 @@ Module SetupTests
         Dim lines As String() = File.ReadAllLines(Path.Combine("TCIC_Lib", "lib1.txt"))
         AssertEqual("TCIC-Lib File", lines(0), "header")
         AssertEqual("2, Channel Name 2, mV, M, 0.0, 0.0, 0, 100", lines(6), "channel 2")
-        ' A copy with channel 2 changed is loaded and saved: the card and Config.txt get its settings.
+        ' A copy with channel 2 and the unit changed is loaded and saved: the card and Config.txt get its settings.
         lines(6) = "2, Kiln, TC-K, M, 0.0, 0.0, 0, 300"
+        lines(4) = lines(4).Replace("C", "F")
         File.WriteAllLines(Path.Combine("TCIC_Lib", "lib2.txt"), lines)
         AnswerDialog("Select TCIC Library File", "lib2.txt", "Open")
         RunMore(f, MenuStep("MenuLoadLib_Click"),
@@ -183,7 +184,7 @@ Module SetupTests
             AddressOf SetupClosed)
         AssertTrue(frmTransp.IsDisposed, "the overlay is closed")
         Dim types As String = CardCommand(6, ":a", "m")
-        AssertTrue(types.StartsWith("MKMMMMMMC"), "input types on the card: " & types & " Config.txt: " & File.ReadAllText("Config.txt"))
+        AssertTrue(types.StartsWith("MKMMMMMMF"), "input types on the card: " & types & " Config.txt: " & File.ReadAllText("Config.txt"))
         AssertTrue(File.ReadAllText("Config.txt").Contains("Kiln, TC-K, 0, 300"), "Config.txt: " & File.ReadAllText("Config.txt"))
         ' Delete asks (answered Yes) and deletes the chosen file.
         AnswerDialog("Select TCIC Library File", "lib1.txt", "Open")
