@@ -302,7 +302,7 @@ Here:
                                     ' The first four characters are the board name and the rest is
                                     ' the version. CR and CRLF are stripped for the title.
                                     sBoardVersionName = GlobalObjects.curReturnString.Substring(0, 4)
-                                    sBoardVersion = GlobalObjects.curReturnString.Replace(vbCr, "")
+                                    sBoardVersion = GlobalObjects.curReturnString.Replace(c_CRLF, "").Replace(vbCr, "")
 
                                     Me.Text = sBoardVersionName & "-MONITOR V3.11, Card-Version " & GlobalObjects.curReturnString.Substring(4) & PortNumber & Detected_Driver
                                     Me.Text = Me.Text.Replace(c_CRLF, "")

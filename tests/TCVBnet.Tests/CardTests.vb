@@ -47,6 +47,13 @@ Module CardTests
         AssertEqual("Open", CurTCfrm(3).lblDviceType.Text, "channel 3")
         AssertEqual("Input Type: TC-J", CurTCfrm(4).lblDviceType.Text, "channel 4")
         AssertTrue(f.sbpColdJunction.Text.Contains("19.5"), "status bar: " & f.sbpColdJunction.Text)
+        ' A log's end lines give the card version on one line.
+        File.WriteAllLines("LastPath.txt", {""})
+        File.WriteAllLines("StartFile.txt", {"group", "log.txt"})
+        CallPrivate(f, "TmrStartSave2File_Tick", Nothing, EventArgs.Empty)
+        File.WriteAllLines("StopFile.txt", {"stop"})
+        CallPrivate(f, "TmrStartSave2File_Tick", Nothing, EventArgs.Empty)
+        AssertEqual("Application Version: V3.11, Card-Version: TCIC V2.05.", File.ReadAllLines("log (COM6).txt").Last(), "end line")
     End Sub
 
     Public Sub TestOutputClickReachesTheCard()
