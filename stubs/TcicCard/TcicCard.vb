@@ -4,7 +4,7 @@
 '   mono TcicCard.exe FOLDER PORT [--address a,b,...] [--readings r1,...,r8] [--cj 23.4]
 '                                 [--name TCIC] [--version 2.05] [--calibration 1.25000]
 '
-' --address   the RS485 addresses of the cards sharing this port (a); a card answers only while ":" and its address selected it
+' --address   the RS485 addresses of the cards sharing this port (a); a card answers only while ":" and its address selected it (but for "z")
 ' --readings  each channel's reading: a number, which varies a little from line to line, or "open" (read as 9999.0)
 ' --cj        the cold-junction temperature; --name, --version and --calibration what V and r answer at first
 Imports System.Collections.Concurrent
@@ -141,6 +141,8 @@ Module TcicCard
             End While
             Pending = more
         End If
+        ' "z" is answered by the selected card or, when no card has the selected address, the port's first card.
+        If card Is Nothing AndAlso c = "z"c Then card = Cards(0)
         If card Is Nothing Then Return ""
         FollowSetpoints(card)
         Return Execute(card, command)

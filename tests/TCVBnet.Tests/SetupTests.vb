@@ -55,7 +55,7 @@ Module SetupTests
     Public Sub TestCardAddressShowsAndChangesTheCardsAddress()
         StartCard(6)
         Dim shown As New List(Of String)
-        RunSteps(6, DialogResult.OK,
+        Dim f As MDIGenForm = RunSteps(6, DialogResult.OK,
             MenuStep("MenuCardAddress_Click"),
             Function(m) ShownAddress(shown),
             Function(m)
@@ -69,6 +69,9 @@ Module SetupTests
         ' The address is read after the data line of the "<" that went out for ":a" has been dropped.
         AssertEqual("a,c", String.Join(",", shown), "addresses shown")
         AssertEqual("c", CardCommand(6, ":c", "z"), "the card's address")
+        ' On exit the program asks the card at ":a" for its address, then selects another address: the card answers no more.
+        CallPrivate(f, "DeSelectCardAddress")
+        AssertEqual("", CardCommand(6, "V"), "reply after exit")
     End Sub
 
     Private Function ShownAddress(ByVal shown As List(Of String)) As Boolean
