@@ -10,7 +10,8 @@ Module StartUp
         F_SEL_PRT.ShowPorts(0)
         F_SEL_PRT.btnUserAction.Text = "Click when disconnected"
         Dim port As Integer = F_SEL_PRT.Get_Port_NumberFromFile()
-        F_SEL_PRT.Save_LastPort_Config(port)
+        ' A file that could not be read gives no port (-2); it is left as it is.
+        If port > 0 Then F_SEL_PRT.Save_LastPort_Config(port)
         FileClose(iFnumLog)
     End Sub
 End Module

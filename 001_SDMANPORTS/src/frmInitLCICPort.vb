@@ -113,6 +113,8 @@ Public Class frmInitLCICPort
         Dim PortName As String
         USB_PortCount = 0
         j = 0
+        ' Each listing replaces the earlier listing of its mode.
+        Array.Clear(If(Dis_Con_nect_Mode = Connect_mode, USB_PortsIn_Connected_Mode, USB_PortsIn_Disconnected_Mode), 0, cMax_PortNumber + 1)
         If Dis_Con_nect_Mode = Connect_mode Then
             ALL_Ports_In_Conneted_Mode = Port_LIST.Items.Count
         Else
@@ -246,6 +248,7 @@ Public Class frmInitLCICPort
                     If LastPortsNumberConfig <> "LastPortsConfigLCIC-WIM" Then
                         FileClose(FileNum)
                         Me.LbLMsg.Text = "invalid file structure"
+                        MessageBox.Show(Me.LbLMsg.Text, "Attention!!!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Return -2
                     End If
 
@@ -351,9 +354,9 @@ GO_TO__btnUserAction_Click:
 
                     ElseIf Not Last_LCIC_WIM_port_Not_Exists Then
 
-                        ' 19 is the length of "Communications Port", so only SCI-named ports get
-                        ' this retry prompt.
-                        If sFoundLCIC_Port_in_Select_Port_list.Substring(0, 19) = "Communications Port" Then
+                        ' 19 is the length of "Communications Port", so only a remembered port with an
+                        ' SCI name gets this retry prompt.
+                        If LastPortsNumberConfig.Substring(0, 19) = "Communications Port" Then
                             mReturn = MessageBox.Show("Last LCIC-WIM port " & PortNumber_In_File & " exists. But the port does not respond." _
                              & vbCr & "Possible problem:" _
                              & vbCr & "                 the board is in use by another application." _

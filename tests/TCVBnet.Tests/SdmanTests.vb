@@ -12,19 +12,29 @@ Module SdmanTests
         Return F_SEL_PRT
     End Function
 
-    ''' <summary>Runs Get_Port_NumberFromFile while act does what the user does on the form, once it is shown.</summary>
-    Function SelectPort(ByVal f As frmInitLCICPort, ByVal act As Action) As Integer
+    Private ReadOnly Shown As New List(Of String)
+
+    ''' <summary>Answers the message boxes with answer, keeping their texts in Shown, and once f is shown does what act does on it.</summary>
+    Function AnswerBoxes(ByVal answer As DialogResult, Optional ByVal f As Form = Nothing, Optional ByVal act As Action = Nothing) As Timer
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each open As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                   If open.GetType().Name = "MessageBoxForm" Then open.DialogResult = DialogResult.OK
+                                   If open.GetType().Name <> "MessageBoxForm" Then Continue For
+                                   Shown.Add(GetField(open, "msgbox_text"))
+                                   open.DialogResult = answer
                                Next
-                               If f.Visible Then
+                               If f IsNot Nothing AndAlso f.Visible Then
                                    t.Stop()
                                    act()
                                End If
                            End Sub
         t.Start()
+        Return t
+    End Function
+
+    ''' <summary>Runs Get_Port_NumberFromFile while act does what the user does on the form, once it is shown.</summary>
+    Function SelectPort(ByVal f As frmInitLCICPort, ByVal act As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As Integer
+        AnswerBoxes(answer, f, act)
         Return f.Get_Port_NumberFromFile()
     End Function
 
@@ -70,16 +80,31 @@ Module SdmanTests
         AssertEqual(4, f.Get_Port_NumberFromFile(), "remembered port")
         AssertTrue(Not f.Visible, "no dialog")
         AssertEqual(921600, iBaudRateCur, "USB baud rate")
-        ' A wrong first line is refused; a file cut short is deleted and the dialog shown.
-        File.WriteAllLines("../LastPortConfig.txt", {"Ports", "USB Serial Port (COM4)", "EndLastPortsNumberConfig", "RS485StartBaudrate:57600"})
-        AssertEqual(-2, PortSelection().Get_Port_NumberFromFile(), "wrong first line")
-        AssertEqual("invalid file structure", F_SEL_PRT.LbLMsg.Text, "message")
+        ' A wrong first line: the start says so and leaves the file as it is.
+        Dim wrong As String() = {"Ports", "USB Serial Port (COM4)", "EndLastPortsNumberConfig", "RS485StartBaudrate:57600"}
+        File.WriteAllLines("../LastPortConfig.txt", wrong)
+        Dim answering As Timer = AnswerBoxes(DialogResult.OK)
+        GetType(frmInitLCICPort).Assembly.GetType("SDMAN_PORTS.StartUp").GetMethod("Main").Invoke(Nothing, Nothing)
+        answering.Stop()
+        AssertEqual("invalid file structure", String.Join("|", Shown), "messages")
+        AssertEqual(String.Join("|", wrong), String.Join("|", File.ReadAllLines("../LastPortConfig.txt")), "file kept")
+        ' A remembered SCI port that does not answer: the user is asked, and Yes shows the dialog.
+        Process.Start("ln", "-s /dev/ttyS2 COM2").WaitForExit()
+        File.WriteAllLines("../LastPortConfig.txt", {"LastPortsConfigLCIC-WIM", "Communications Port (COM2)", "EndLastPortsNumberConfig", "RS485StartBaudrate:57600"})
+        Dim h As frmInitLCICPort = PortSelection()
+        AssertEqual(4, SelectPort(h, Sub()
+                                         h.chkManualPortSelection.Checked = True
+                                         h.Port_LIST.SelectedIndex = 1
+                                         h.btnStart.PerformClick()
+                                     End Sub, DialogResult.Yes), "port chosen after the question")
+        AssertTrue(Shown.Last().StartsWith("Last LCIC-WIM port 2 exists. But the port does not respond."), "question: " & Shown.Last())
+        ' A file cut short is deleted and the dialog shown.
         File.WriteAllLines("../LastPortConfig.txt", {"LastPortsConfigLCIC-WIM", "USB Serial Port (COM4)"})
         Dim g As frmInitLCICPort = PortSelection()
         g.ShowPorts(0)
         AssertEqual(4, SelectPort(g, Sub()
                                          g.chkManualPortSelection.Checked = True
-                                         g.Port_LIST.SelectedIndex = 0
+                                         g.Port_LIST.SelectedIndex = 1
                                          g.btnStart.PerformClick()
                                      End Sub), "port chosen in the dialog")
         AssertTrue(Not File.Exists("../LastPortConfig.txt"), "the short file was deleted")
@@ -87,11 +112,13 @@ Module SdmanTests
 
     Public Sub TestUnpluggingFindsThePort()
         StartCard(4)
+        StartCard(5)
         Dim f As frmInitLCICPort = PortSelection()
-        f.ShowPorts(0)
+        f.ShowPorts(0)   ' the board on COM5 is plugged in at the start
         Dim port As Integer = SelectPort(f, Sub()
+                                                File.Move("COM5", "COM5.unplugged")
                                                 f.btnUserAction.PerformClick()   ' disconnected
-                                                StartCard(5)
+                                                File.Move("COM5.unplugged", "COM5")
                                                 f.btnUserAction.PerformClick()   ' connected
                                             End Sub)
         AssertEqual(5, port, "the port that appeared")
