@@ -430,10 +430,6 @@ Partial Public Class MDIGenForm
                 AutoFileName = LineInput(iFnum)
                 FileClose(iFnum)
                 StartSave2FileInGroup_Flag = True
-                StartDateTime = GetTickCount_Ext()
-                LogFileCounter = 0
-                Time_MS_Prev = 0
-                Time_MS_Curr = 0
                 StartSave2File()
                 StopSave2FileInGroup_Flag = False
             End If
@@ -442,8 +438,6 @@ Partial Public Class MDIGenForm
             If Not StopSave2FileInGroup_Flag Then
                 StopSave2FileInGroup_Flag = True
                 StopSave2File()
-                StartDateTime = 0
-                Do_Show_DateTime_Enabled(True)
                 StartSave2FileInGroup_Flag = False
             End If
         End If
@@ -463,6 +457,11 @@ Partial Public Class MDIGenForm
         End If
 
 
+        ' Each log starts its time base and counters afresh, so its Timer column starts near 0.
+        StartDateTime = GetTickCount_Ext()
+        LogFileCounter = 0
+        Time_MS_Prev = 0
+        Time_MS_Curr = 0
         Do_Show_DateTime_Enabled(False)
 
         iFnum = FreeFile()
@@ -548,6 +547,8 @@ Partial Public Class MDIGenForm
 
         StartSave2File_Flag = False
         TCiCFile_is_Open = False
+        StartDateTime = 0
+        Do_Show_DateTime_Enabled(True)
 
         'This code close file names to the file for all opened
         'Charts outside of this program, to disable this file open file in "Report" program

@@ -138,16 +138,10 @@ Partial Public Class MDIGenForm
     ''' </summary>
     Private Sub btnStartSave2file_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStartSave2file.Click
         If StartSave2File_Flag = False Then
-            StartDateTime = GetTickCount_Ext()
-            LogFileCounter = 0
-            Time_MS_Prev = 0
-            Time_MS_Curr = 0
             StartSave2File()
             SaveConfigTime()
         Else
             StopSave2File()
-            StartDateTime = 0
-            Do_Show_DateTime_Enabled(True)
         End If
     End Sub
 
