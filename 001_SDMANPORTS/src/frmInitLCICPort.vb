@@ -95,12 +95,16 @@ Public Class frmInitLCICPort
         End If
         If LbLMsg_counter Mod 10 = 0 Then
             LbLMsg.ForeColor = Color.Green
-            btnUserAction.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+            Using replacedFont As Font = btnUserAction.Font
+                btnUserAction.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+            End Using
             btnUserAction.ForeColor = Color.Green
         Else
             If LbLMsg_counter Mod 5 = 0 Then
                 LbLMsg.ForeColor = Color.Red
-                btnUserAction.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+                Using replacedFont As Font = btnUserAction.Font
+                    btnUserAction.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+                End Using
                 btnUserAction.ForeColor = Color.OrangeRed
             Else
             End If
