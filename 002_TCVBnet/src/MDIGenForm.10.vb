@@ -195,12 +195,11 @@ Partial Public Class MDIGenForm
         Loop
 
         GetStartInformation("V", cCompare, 50)
-        If cCompare.Length > 5 Then
+        If cCompare.Length > 9 Then
             If cCompare.Substring(0, 6) = "TCIC V" Then
                 Me.Text = cCompare.Substring(0, 4) & "-MONITOR V3.11, Card-Version " & cCompare.Substring(4, 6) & PortNumber
                 ' For a reply "TCIC V2.05", Substring(6, 4) is "2.05", so k is 205. The title gets
-                ' " V2.05" from Substring(4, 6). Both calls need at least 10 characters, not the 6
-                ' checked above.
+                ' " V2.05" from Substring(4, 6). Both calls need the 10 characters checked above.
                 k = 100.0 * CDbl(cCompare.Substring(6, 4))
 
                 ' The minimum also works out to 205, so card versions below 2.05 end the
@@ -362,7 +361,7 @@ Partial Public Class MDIGenForm
         ' Only the first character of the reply to "z" is read. "a" needs nothing more, "b" is
         ' followed by ":c", and anything else is followed by ":b". The function returns True on
         ' every path.
-        cCompare = cInput.Substring(0, 1)
+        cCompare = Strings.Left(cInput, 1)
         Select Case cCompare
             Case "a"
                 Return True
@@ -514,6 +513,7 @@ Partial Public Class MDIGenForm
                 FileClose(ii)
                 bCloseFile = True
             Catch ex As Exception
+                FileClose(ii)
                 Application.DoEvents()
             End Try
         End While
@@ -565,6 +565,7 @@ Partial Public Class MDIGenForm
                 FileClose(ii)
                 bCloseFile = True
             Catch ex As Exception
+                FileClose(ii)
                 Application.DoEvents()
             End Try
         End While

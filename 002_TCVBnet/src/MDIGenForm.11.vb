@@ -270,10 +270,10 @@ Partial Public Class MDIGenForm
                 ' This is the number of lines read, not the number of ports found.
                 RealNumberOfPorts = ii
                 iCounter = 10
-                FileClose(Me.iFnum)
+                FileClose(iFl)
             End If
         Catch excpt As Exception
-            FileClose(Me.iFnum)
+            FileClose(iFl)
             Do_Stop()
         End Try
     End Sub
@@ -352,7 +352,6 @@ Partial Public Class MDIGenForm
                     Me.chlstbxTCIC.Height = CInt(0.8 * Me.GrSelectPort.Height)
                 End If
                 Me.chlstbxTCIC.Visible = True : Me.chlstbxTCIC.Enabled = True
-                Me.m_ModemPort = 3
             Else
                 Me.GrSelectPort.Visible = False
             End If

@@ -111,7 +111,9 @@ Cont_reading:
         Catch
             NoFreeTCIC()
         Finally
-            ' The flag is cleared on every exit path, including the early exit and a failed open.
+            ' The port is closed and the flag cleared on every exit path, including the early exit
+            ' and a failed open or write.
+            m_CommPort.Close()
             m_StartStopFlag = False
         End Try
     End Sub

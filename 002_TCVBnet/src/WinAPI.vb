@@ -10,7 +10,7 @@ Module WinAPI
     ''' This is the ANSI variant. The caller passes a pre-filled string as the buffer together with
     ''' its length, and the path comes back NUL-terminated inside it.
     ''' </summary>
-    Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Long
+    Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
     Public Declare Function FT_GetDeviceInfoDetail Lib "FTD2XX.dll" (ByVal Index As Integer, ByRef Flags As Integer, ByRef TheType As Integer, ByRef ID As Integer, _
                                                 ByRef LocId As Integer, ByVal SerialNumber As String, ByVal Description As String, _
                                                 ByRef Handle As Integer) As Integer

@@ -20,14 +20,14 @@ int QueryPerformanceFrequency(long long *frequency)
 }
 
 /* The Windows folder: WINDIR from the environment, else C:\Windows. Writes it with its NUL into buffer
-   when it fits in *size characters and returns its length; otherwise returns the size it needs. */
-long long GetWindowsDirectoryA(char *buffer, int *size)
+   when it fits in size characters and returns its length; otherwise returns the size it needs. */
+unsigned int GetWindowsDirectoryA(char *buffer, unsigned int size)
 {
     const char *dir = getenv("WINDIR");
     size_t len;
     if (dir == NULL) dir = "C:\\Windows";
     len = strlen(dir);
-    if ((long long)len + 1 > *size) return (long long)len + 1;
+    if (len + 1 > size) return (unsigned int)(len + 1);
     memcpy(buffer, dir, len + 1);
-    return (long long)len;
+    return (unsigned int)len;
 }

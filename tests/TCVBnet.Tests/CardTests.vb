@@ -29,6 +29,7 @@ Module CardTests
         CallPrivate(f, "CheckForPorts")
         AssertEqual(2, GetField(f, "m_ModemPortNumber"), "cards found")
         AssertEqual("COM7,COM8", String.Join(",", f.chlstbxTCIC.Items.Cast(Of String)()), "port list")
+        AssertEqual(8, GetField(f, "m_ModemPort"), "the port until the user chooses: the last card found")
     End Sub
 
     Public Sub TestStartChecksResetAnUncalibratedCard()
