@@ -312,7 +312,7 @@ Partial Public Class FrmSetPoint
                 TempStr = "C"
             End If
 
-            PrintLine(Output, "Cold JuncTemp, 20, C")
+            PrintLine(Output, "Cold JuncTemp, 20, " & TempStr)
 
             PrintLine(Output, "Sampling Rate in sec, " & GetSamplingRateInSec())
 
@@ -358,6 +358,7 @@ Partial Public Class FrmSetPoint
             MDIGenForm.DefInstance.StartSP_parameters = False
 
         Catch exc As Exception
+            FileClose(Output)
             MessageBox.Show ("--->" + exc.ToString)
         End Try
 

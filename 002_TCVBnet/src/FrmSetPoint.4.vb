@@ -296,7 +296,7 @@ Partial Public Class FrmSetPoint
 	
 	Sub SendVar2SetPointData()
         MDIGenForm.DefInstance.LbL_CJT_unit.Text = GlobalObjects.strColdJuncTempCF
-        txtSamplingRate.Text = MdlGraphEDG.m_SampleInterval_in_ms222.ToString
+        txtSamplingRate.Text = (MdlGraphEDG.m_SampleInterval_in_ms222 / 1000).ToString
         cbxFilter.Text = GlobalObjects.gsFilterLevel
 
         Dim i As Short
@@ -564,6 +564,7 @@ Partial Public Class FrmSetPoint
         Catch ex As Exception
             MessageBox.Show("Unable to communicate with TCIC." & vbCrLf & "Possibly card in use by another application or none is connected.")
         Finally
+            m_CommPort.Close()
         End Try
 
     End Sub

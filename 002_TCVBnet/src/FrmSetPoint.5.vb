@@ -639,12 +639,12 @@ Partial Public Class FrmSetPoint
         NewSPOutputModeString = ""
 
         For i = 1 To 8
-            If CBTypeTC(i).Text = "mV" Or CBTypeTC(i).Text = "M" Then
+            If CBTypeTC(i).Text = "mV" Or CBTypeTC(i).Text = "None" Then
                 resultstr = resultstr & "M"
             Else
-                resultstr = resultstr & CBTypeTC(i).Text
+                resultstr = resultstr & CBTypeTC(i).Text.Substring(3, 1)
             End If
-            NewSPOutputModeString = NewSPOutputModeString & cbxOutputMode(i).Text
+            NewSPOutputModeString = NewSPOutputModeString & GetOutputModeChar(cbxOutputMode(i).Text)
 
             ' Same letter scheme as GetSP_OnMaxString and GetSP_OffMinString: "A" to "H" for
             ' on/max and "a" to "h" for off/min.

@@ -100,7 +100,7 @@ Partial Public Class FrmSetPoint
                 If StrComp(gsCardFilterLib, cHigh) Then gsCardFilterLib = cStd
 
                 Me.cbxCardFilter.Text = gsCardFilterLib
-                gsFilterLevelCh = gsCardFilterLib
+                gsCardFilterCh = gsCardFilterLib
 
 
                 Input(FileNum, strTemp)

@@ -734,7 +734,7 @@ Module GlobalObjects
 
     Public Sub SaveLibraryDefault()
         Dim FileNumber As Integer
-        Dim fs As String = "Library.txt"
+        Dim fs As String = "Configlib.txt"
         Dim i As Integer
         FileNumber = FreeFile()
         FileOpen(FileNumber, fs, OpenMode.Output)
@@ -868,7 +868,7 @@ Module GlobalObjects
             s = ssControl.Name
             ssControl.Top = kH * ssControl.Top
             ssControl.Left = kW * ssControl.Left
-            ssControl.Width = kH * ssControl.Width
+            ssControl.Width = kW * ssControl.Width
             ssControl.Height = kH * ssControl.Height
         Next
     End Sub
@@ -1036,7 +1036,7 @@ Module GlobalObjects
         If RestUpMax > 0 Then
             Max = Max + Meter.LargeTickFrequency - RestUpMax
         Else
-            Max = Max + RestUpMax
+            Max = Max - RestUpMax
         End If
         Meter.Maximum = Max
         Meter.Minimum = Min
@@ -1091,7 +1091,7 @@ Module GlobalObjects
         If RestUpMax > 0 Then
             Max = Max + Meter.LargeTickFrequency - RestUpMax
         Else
-            Max = Max + RestUpMax
+            Max = Max - RestUpMax
         End If
         Meter.Maximum = Max
         Meter.Minimum = Min

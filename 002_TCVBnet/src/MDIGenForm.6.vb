@@ -298,7 +298,7 @@ Partial Public Class MDIGenForm
                 If SaveFromLibrary_Flag = True Then
                     LibraryChannel = LibraryChannel + 1
                     If LibraryChannel <= 8 Then
-                        curSentString = "$" & Chr(97 + LibraryChannel - 1) & frmSetup.txtSP_OnMax(LibraryChannel).Text & vbCr
+                        curSentString = "$" & Chr(97 + LibraryChannel - 1) & frmSetup.txtSP_OffMin(LibraryChannel).Text & vbCr
                         frmSetup.txtSP_OffMin(LibraryChannel).BackColor = Color.Yellow
                     Else
                         ' After the eighth off/min, the library load wraps to channel 1 and starts

@@ -90,8 +90,8 @@ Partial Public Class MDIGenForm
         Dim LastPathPrevious As String
         autofilename_Renamed = AutoFileName
         CurrentDirectoryName = System.IO.Directory.GetCurrentDirectory
-        LastPath = CurrentDirectoryName & "\TCIC_Readings"
         LastPathPrevious = LastPath
+        LastPath = CurrentDirectoryName & "\TCIC_Readings"
         ' The readings folder lives under the current directory and is created if missing, so the
         ' dialog can open there.
         If System.IO.Directory.Exists(LastPath) = False Then

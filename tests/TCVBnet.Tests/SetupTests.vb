@@ -116,7 +116,7 @@ Module SetupTests
             End Function,
             AddressOf SetupClosed)
         AssertTrue(CardCommand(6, ":a", "m").StartsWith("MKMMMMMMF"), "input types and unit on the card")
-        AssertTrue(File.ReadAllText("Config.txt").Contains("Kiln, TC-K,"), "Config.txt: " & File.ReadAllText("Config.txt"))
+        AssertTrue(File.ReadAllText("Config.txt").Contains("Kiln, TC-K,") And File.ReadAllText("Config.txt").Contains("Cold JuncTemp, 20, F"), "Config.txt: " & File.ReadAllText("Config.txt"))
         AssertTrue(CurTCfrm(2).lblDviceType.Text.EndsWith("TC-K"), "channel 2: " & CurTCfrm(2).lblDviceType.Text)
     End Sub
 
