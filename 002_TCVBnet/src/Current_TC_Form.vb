@@ -139,6 +139,8 @@ Public Class Current_TC_Form
         Dim gfx As System.Drawing.Graphics = Me.CreateGraphics()
         Dim Fnt As New System.Drawing.Font("Courier New", fs, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(177, Byte))
         gfx.DrawString(ch, Fnt, Br, x, y)
+        Fnt.Dispose()
+        gfx.Dispose()
 
     End Sub
 
@@ -159,6 +161,8 @@ Public Class Current_TC_Form
         ' gives a shadowed 120 pt character.
         DrawChar(curMeterStr, TextSolidBrush, 120, 40, 10)
         DrawChar(curMeterStr, CoverSolidBrush, 120, 45, 15)
+        CoverSolidBrush.Dispose()
+        TextSolidBrush.Dispose()
 
 
     End Sub

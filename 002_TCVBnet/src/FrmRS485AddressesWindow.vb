@@ -29,7 +29,7 @@ Partial Public Class FrmRS485AddressesWindow
 
     Private Function ScanAddress(ByVal txt_RS485Addr As TextBox) As Boolean
         Dim Couter As Integer
-        Dim port As Integer = CType(cbxRS485_Port.Text, Integer)
+        Dim port As Integer = CInt(Val(cbxRS485_Port.Text))
         If port = iInitialPort Then
             MessageBox.Show("Incorrect RS485 port (can't be the same as the initial port) ", "Attention!!!" _
                             , MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -384,7 +384,6 @@ Partial Public Class MDIGenForm
                         End If
                     End If
                 End If
-                SampCompensation = -100
             End If
             CurTimeStr = CurTime.ToString("0")
             CurTimeStr = CurTimeStr & vbTab
@@ -498,10 +497,11 @@ Partial Public Class MDIGenForm
                     System.Array.Sort(TempArr_6)
                     System.Array.Sort(TempArr_7)
                     System.Array.Sort(TempArr_8)
+                    Avers = 0
                     For LasAds = cnt_1_4 To cnt_5_8
-                        Avers = Avers + TempArr_1(LasAds)
+                        Avers = Avers + CType(Choose(cnt_str, TempArr_1, TempArr_2, TempArr_3, TempArr_4, TempArr_5, TempArr_6, TempArr_7, TempArr_8), Single())(LasAds)
                     Next LasAds
-                    Avers = Avers / (cnt_5_8 - cnt_1_4)
+                    Avers = Avers / (cnt_5_8 - cnt_1_4 + 1)
                     TempStrArr(cnt_str) = Format(Avers, "0.000") & vbTab
 
                     Dim NumsLen As Integer

@@ -337,6 +337,7 @@ Public Class frmGraph
 			x1 = y2
 			G.DrawLine(Pen_Black, MaxW, y2, MidW, x1)
 		Next
+		G2.Dispose()
 
 	End Sub
 
@@ -387,7 +388,7 @@ Public Class frmGraph
 	Private Sub MinMaxRange_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 		Try
 			If IsNumeric(sender.Text) Then
-				frmGraph_Resize(sender, e)
+				frmGraph_Resize(Me, e)
 			End If
 		Catch
 

@@ -38,6 +38,9 @@ Module LogTests
         CallPrivate(CurTCfrm(1), "btnShowGraph_Click", Nothing, EventArgs.Empty)
         RunDemoLoop(f, 1500)
         AssertTrue(CurGraph(1).TimeCounter > 5, "samples on the graph: " & CurGraph(1).TimeCounter)
+        ' New limits restart this graph's count.
+        CurGraph(1).txtMaxRange.Text = "500"
+        AssertEqual(0, GraphCounter(1), "channel 1's graph count after new limits")
         AssertTrue(Not CurTCfrm(1).btnShowGraph.Enabled, "the graph button waits for the graph to close")
         CurGraph(1).Close()
         AssertTrue(CurTCfrm(1).btnShowGraph.Enabled, "the graph button again")

@@ -43,5 +43,8 @@ Module RS485Tests
         AssertTrue(Not CallPrivate(w, "Is_TCIC_RS485Port", 7, ":b"), "initial port")
         AssertEqual("RS485 port is the same as Initial Port.", w.BtnStart.Text, "message")
         AssertEqual("", CallPrivate(w, "Get_Value_After", ":", "  "), "empty line")
+        ' No port found, so none in the box: the address is not found.
+        w.cbxRS485_Port.Text = ""
+        AssertTrue(Not CallPrivate(w, "ScanAddress", w.txtRS485Addr), "a scan with no port")
     End Sub
 End Module
