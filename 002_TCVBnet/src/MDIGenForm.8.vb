@@ -384,6 +384,7 @@ Partial Public Class MDIGenForm
                         End If
                     End If
                 End If
+                SampCompensation = -100
             End If
             CurTimeStr = CurTime.ToString("0")
             CurTimeStr = CurTimeStr & vbTab
