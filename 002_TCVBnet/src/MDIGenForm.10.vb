@@ -417,9 +417,12 @@ Partial Public Class MDIGenForm
             If Not StartSave2FileInGroup_Flag Then
                 Dim iFnum As Integer
                 iFnum = FreeFile()
-                FileOpen(iFnum, "LastPath.txt", OpenMode.Input)
-                LastPath = LineInput(iFnum)
-                FileClose(iFnum)
+                ' Without LastPath.txt (no folder chosen yet) StartSave2File uses the current folder.
+                If File.Exists("LastPath.txt") Then
+                    FileOpen(iFnum, "LastPath.txt", OpenMode.Input)
+                    LastPath = LineInput(iFnum)
+                    FileClose(iFnum)
+                End If
 
 
                 FileOpen(iFnum, cStartFile, OpenMode.Input)
