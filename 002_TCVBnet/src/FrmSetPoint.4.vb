@@ -559,8 +559,6 @@ Partial Public Class FrmSetPoint
 
             System.Windows.Forms.Application.DoEvents()
 
-            m_CommPort.Close()
-
         Catch ex As Exception
             MessageBox.Show("Unable to communicate with TCIC." & vbCrLf & "Possibly card in use by another application or none is connected.")
         Finally

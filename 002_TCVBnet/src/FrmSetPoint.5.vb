@@ -630,7 +630,6 @@ Partial Public Class FrmSetPoint
 
     Private Sub SendData2USBPort()
         Dim i As Integer
-        Dim resultstr As String = ""
 
         btnSave2Library.Enabled = False
         Save2Library_Flag = True
@@ -639,11 +638,6 @@ Partial Public Class FrmSetPoint
         NewSPOutputModeString = ""
 
         For i = 1 To 8
-            If CBTypeTC(i).Text = "mV" Or CBTypeTC(i).Text = "None" Then
-                resultstr = resultstr & "M"
-            Else
-                resultstr = resultstr & CBTypeTC(i).Text.Substring(3, 1)
-            End If
             NewSPOutputModeString = NewSPOutputModeString & GetOutputModeChar(cbxOutputMode(i).Text)
 
             ' Same letter scheme as GetSP_OnMaxString and GetSP_OffMinString: "A" to "H" for
@@ -651,8 +645,7 @@ Partial Public Class FrmSetPoint
             NewSP_OnMaxValue(i) = Chr(65 + i - 1) & txtSP_OnMax(i).Text & vbCr
             NewSP_OffMinValue(i) = Chr(97 + i - 1) & txtSP_OffMin(i).Text & vbCr
         Next
-        resultstr = resultstr & cbCJTCF.Text.Substring(1, 1)
-        curSentString = "M" & resultstr & vbCr
+        curSentString = GetTC_typeString()
         iLenTstr = 4
         NewSPOutputModeString = NewSPOutputModeString & vbCr
 

@@ -107,7 +107,6 @@ Cont_reading:
             TcicAnswer = AnswerStr
             System.Threading.Thread.Sleep(50)
             System.Windows.Forms.Application.DoEvents()
-            m_CommPort.Close()
         Catch
             NoFreeTCIC()
         Finally
