@@ -82,7 +82,7 @@ Public Class frmInitLCICPort
     Const Selector_Board_canot_detect_automatically As Integer = 1
     Const Selector_User_detects_manually As Integer = 2
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmInitLCICPort_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -112,14 +112,14 @@ Public Class frmInitLCICPort
         End If
 
     End Sub
-    Private Sub Send_Port_Numbers_to_Array(ByVal Dis_Con_nect_Mode As Integer)
+    Private Sub Send_Port_Numbers_to_Array(ByVal Dis_Connect_mode As Integer)
         Dim i, USB_PortCount, j, Device_Found_in_Port_Number As Integer
         Dim PortName As String
         USB_PortCount = 0
         j = 0
         ' Each listing replaces the earlier listing of its mode.
-        Array.Clear(If(Dis_Con_nect_Mode = Connect_mode, USB_PortsIn_Connected_Mode, USB_PortsIn_Disconnected_Mode), 0, cMax_PortNumber + 1)
-        If Dis_Con_nect_Mode = Connect_mode Then
+        Array.Clear(If(Dis_Connect_mode = Connect_mode, USB_PortsIn_Connected_Mode, USB_PortsIn_Disconnected_Mode), 0, cMax_PortNumber + 1)
+        If Dis_Connect_mode = Connect_mode Then
             ALL_Ports_In_Conneted_Mode = Port_LIST.Items.Count
         Else
             ALL_Ports_In_Disconneted_Mode = Port_LIST.Items.Count
@@ -133,7 +133,7 @@ Public Class frmInitLCICPort
             If Device_Found_in_Port_Number >= 1 And Device_Found_in_Port_Number <= cMax_PortNumber Then
 
                 If PC_PortUSB_or_SCI(Device_Found_in_Port_Number) = cPC_PortUSB Then
-                    If Dis_Con_nect_Mode = Connect_mode Then
+                    If Dis_Connect_mode = Connect_mode Then
                         USB_PortsIn_Connected_Mode(USB_PortCount) = Device_Found_in_Port_Number
                     Else
                         USB_PortsIn_Disconnected_Mode(USB_PortCount) = Device_Found_in_Port_Number
@@ -219,7 +219,7 @@ Public Class frmInitLCICPort
     End Sub
 
     Public Function Get_Port_NumberFromFile() As Integer
-        Dim iVariant, iFoundAt, PortNumber_In_File, FileNum As Integer
+        Dim iFoundAt, PortNumber_In_File, FileNum As Integer
         Dim LastPortsNumberConfig, LastLCIC_WIM_BaudRateLine As String
         Dim Lci_Wim_Port_Found, sFoundLCIC_Port_in_Select_Port_list As String
         Dim i, LastLCIC_WIM_PortNumber, FoundLCIC_PortNumber As Integer
@@ -227,11 +227,10 @@ Public Class frmInitLCICPort
         Dim str As String
         Dim ex, ex2 As Exception
         Dim mReturn As DialogResult
-        Dim iSystemButtonNumber As Integer
+        Dim iColonAt As Integer
 
         PortNumber_In_File = 1
-        ' This path is relative to the current directory. Save_LastPort_Config writes the same
-        ' file under a literal path, so the two must stay equal.
+        ' This path is relative to the current directory, as in Save_LastPort_Config.
         str = "..\" & cLastPortConfig_txt
         Do
             If File.Exists(str) Then
@@ -280,16 +279,16 @@ Public Class frmInitLCICPort
                                     Exit For
                                 End If
                             End If
-                            iSystemButtonNumber = LastLCIC_WIM_BaudRateLine.IndexOf(":")
+                            iColonAt = LastLCIC_WIM_BaudRateLine.IndexOf(":")
                             If sShortPortName.IndexOf(cPC_PortSCI) >= 0 Then
                                 Try
-                                    If iSystemButtonNumber > 0 Then
+                                    If iColonAt > 0 Then
 
 
                                         ' Example "RS485StartBaudrate:57600": ':' is at 18, so
                                         ' Substring(19) gives 57600. A missing colon or a parse
                                         ' error leaves 115200.
-                                        iBaudRateCur = System.Convert.ToInt32(LastLCIC_WIM_BaudRateLine.Substring(iSystemButtonNumber + 1))
+                                        iBaudRateCur = System.Convert.ToInt32(LastLCIC_WIM_BaudRateLine.Substring(iColonAt + 1))
                                         If iBaudRateCur > 115200 Then iBaudRateCur = 115200
 
                                     Else
@@ -317,7 +316,6 @@ Public Class frmInitLCICPort
                     FileClose(FileNum)
                     If gsAddressScanString = "RS232adr0" Then
                         F_SEL_RS485Address.Hide()
-                        gsAddressScanString = "RS232adr0"
                         GoTo GO_TO__btnUserAction_Click
                     End If
 
@@ -327,7 +325,6 @@ Public Class frmInitLCICPort
                     ' and the loop retries; the file is then absent, so control falls through to
                     ' the selection dialog. Any other error calls DoStop.
                     If ex.Message = "Input past end of file." Then
-                        iBaudRateCur = iBaudRateCur
                         sShortPortName_defined_Flag = False
                         File.Delete(str)
                         Continue Do
@@ -411,11 +408,8 @@ GO_TO__Select_Port_Dialog:
         Do While User_clicked_When_Connect_Flag = False
             Application.DoEvents()
             If ManualSelectedPort_flag = True Then
-                Do
-                    User_clicked_When_Connect_Flag = True
-                    Return ManualSelectedPort
-
-                Loop
+                User_clicked_When_Connect_Flag = True
+                Return ManualSelectedPort
 
             End If
         Loop
@@ -486,7 +480,6 @@ GO_TO__Select_Port_Dialog:
             End If
         End If
         PortNumber_In_File = gSelectedPort
-        iVariant = 1
         Return PortNumber_In_File
 
     End Function
@@ -500,7 +493,7 @@ GO_TO__Select_Port_Dialog:
         If chkRememberPort.CheckState = CheckState.Unchecked Then Exit Sub
 
         FileClose(FileNum)
-        FileOpen(FileNum, "..\LastPortConfig.txt", OpenMode.Output)
+        FileOpen(FileNum, "..\" & cLastPortConfig_txt, OpenMode.Output)
         PrintLine(FileNum, "LastPortsConfigLCIC-WIM")
         ' Only a list entry whose number equals PortNumber is written. With no match the file has
         ' three lines instead of four, so the next read runs past the end and the file is deleted.
@@ -641,7 +634,6 @@ GO_TO__Select_Port_Dialog:
     End Function
     Private Function Is_USB2COM(ByVal DevMan_PortName As String) As Boolean
         Dim iFoundAt, DeviceFoundPortNum As Integer
-        DeviceFoundPortNum = 1
         iFoundAt = DevMan_PortName.IndexOf("BT Port")
         If iFoundAt >= 0 Then
             Return False
@@ -751,7 +743,6 @@ GO_TO__Select_Port_Dialog:
         Dim m_index As UInteger
         Dim Num_For_Iter As Long = 0
 
-        m_index = Convert.ToUInt32(Num_For_Iter)
         'Get device name
         Dim Status As Int32 = 0
         Port_LIST.Items.Clear()
@@ -780,8 +771,6 @@ GO_TO__Select_Port_Dialog:
                         PortNumberInComm_PortsNotLCIC_WIM = COMM_PortsNotLCIC_WIM(DeviceFoundPortNum)
                         If PortNumberInComm_PortsNotLCIC_WIM = 0 Then
                             Port_LIST.Items.Add(DeviceFoundPortName)
-                            FoundPortLine = FoundPortLine
-
                         End If
                     End If
                 End If
