@@ -218,7 +218,7 @@ Partial Public Class FrmSetPoint
         ' Nothing is copied or saved unless TestMinMaxTempF accepts the limits.
         If TestMinMaxTempF() = True Then
             ' Stored in milliseconds, e.g. a 0.5 s rate gives 500.
-            m_SampleInterval_in_ms222 = CInt(1000 * GetSamplingRateInSec())
+            m_SampleInterval_in_ms = CInt(1000 * GetSamplingRateInSec())
             Show_SamplingRate_in_StatusBar()
 
             For i_Ch As Short = 1 To 8
@@ -247,7 +247,7 @@ Partial Public Class FrmSetPoint
 
     Private Sub SendSetPointData2Var()
         strColdJuncTempCF = cbCJTCF.Text
-        m_SampleInterval_in_ms222 = CInt(1000 * GetSamplingRateInSec())
+        m_SampleInterval_in_ms = CInt(1000 * GetSamplingRateInSec())
         Show_SamplingRate_in_StatusBar()
 
         For i_Ch As Short = 1 To 8

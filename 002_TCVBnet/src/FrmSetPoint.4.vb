@@ -6,7 +6,7 @@ Partial Public Class FrmSetPoint
 	'modem port
 
 	Private Function TestMinMaxTempF() As Boolean
-		Dim j, i As Byte
+		Dim j As Byte
 		Dim f As Boolean
 		' Sized 0..8 so the channels can use indices 1..8.
 		Dim strMaxTempCh(8) As String '= MaxTemp | MinTemp
@@ -56,7 +56,7 @@ Partial Public Class FrmSetPoint
 		
         ' This runs even after a failed rate check. A non-numeric manual entry falls back to 5 s,
         ' so the interval becomes 5000 ms; 0.5 s gives 500 ms.
-        MdlGraphEDG.m_SampleInterval_in_ms222 = CInt(1000 * GetSamplingRateInSec())
+        MdlGraphEDG.m_SampleInterval_in_ms = CInt(1000 * GetSamplingRateInSec())
         GlobalObjects.Show_SamplingRate_in_StatusBar()
 		
         '2. Test Min-Max temperatures limits
@@ -187,7 +187,6 @@ Partial Public Class FrmSetPoint
 		Dim j As Integer
 		
 		
-		Dim strMess As String
 		Dim TempMaxLim As Double
 		Dim TempMinLim As Double
 		' ±2000 are the starting limits passed to Get_Temp_Abs_Limits for this channel.
@@ -218,7 +217,6 @@ Partial Public Class FrmSetPoint
 	''' Maps E/J/K/R/S/T to 1..6. Any other text gives 0 and returns False.
 	''' </summary>
 	Function TypeTC_Ch_2_Int2(ByVal myChar As String, ByRef MyInt As Integer) As Boolean
-		Dim s_1 As String
 		
 		TypeTC_Ch_2_Int2 = True
 		Select Case myChar
@@ -269,12 +267,10 @@ Partial Public Class FrmSetPoint
 	
 	Private Sub txtChannelName2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 		Dim indx As Short = 1
-		Dim MyVal As String
 	End Sub
 	
 	Private Sub txtChannelNameBase_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
 		Dim indx As Short = 1
-		Dim MyVal As String
 		SetSaveCFG_BackEnaStat(ChangingSettingsStart)
 		btnSave2Library.Enabled = True
     End Sub
@@ -296,7 +292,7 @@ Partial Public Class FrmSetPoint
 	
 	Sub SendVar2SetPointData()
         MDIGenForm.DefInstance.LbL_CJT_unit.Text = GlobalObjects.strColdJuncTempCF
-        txtSamplingRate.Text = (MdlGraphEDG.m_SampleInterval_in_ms222 / 1000).ToString
+        txtSamplingRate.Text = (MdlGraphEDG.m_SampleInterval_in_ms / 1000).ToString
         cbxFilter.Text = GlobalObjects.gsFilterLevel
 
         Dim i As Short
@@ -315,21 +311,21 @@ Partial Public Class FrmSetPoint
 	Private Sub SetRadioButtonSamplingRate2()
 		' Maps a stored interval to a button: up to 50 ms is Max, up to 500 ms is 0.5 s, anything
 		' longer is Manual. For Manual, the seconds value is the source: 2.5 s gives 2500 ms.
-		If MdlGraphEDG.m_SampleInterval_in_ms222 <= 50 Then
+		If MdlGraphEDG.m_SampleInterval_in_ms <= 50 Then
             rdbSampRateMax.Checked = True
-        ElseIf MdlGraphEDG.m_SampleInterval_in_ms222 <= 500 Then
+        ElseIf MdlGraphEDG.m_SampleInterval_in_ms <= 500 Then
             rdbSampRate0_5sec.Checked = True
         Else
             rdbSampRManual.Checked = True
             txtSamplingRate.Text = MdlGraphEDG.m_SampleInterval_in_sec.ToString
-            MdlGraphEDG.m_SampleInterval_in_ms222 = CInt(1000 * MdlGraphEDG.m_SampleInterval_in_sec)
+            MdlGraphEDG.m_SampleInterval_in_ms = CInt(1000 * MdlGraphEDG.m_SampleInterval_in_sec)
             GlobalObjects.Show_SamplingRate_in_StatusBar()
             txtSamplingRate.Enabled = True
         End If
 
         ' In every branch the seconds value is rebuilt from the milliseconds, e.g. 50 ms gives
         ' 0.05 s, and the box shows seconds.
-        MdlGraphEDG.m_SampleInterval_in_sec = 0.001 * MdlGraphEDG.m_SampleInterval_in_ms222
+        MdlGraphEDG.m_SampleInterval_in_sec = 0.001 * MdlGraphEDG.m_SampleInterval_in_ms
 
         txtSamplingRate.Text = MdlGraphEDG.m_SampleInterval_in_sec.ToString()
     End Sub
@@ -476,14 +472,14 @@ Partial Public Class FrmSetPoint
 	
 	
 	Private Sub rdbSampRateMax_CheckedChanged2(ByVal sender As System.Object, ByVal e As System.EventArgs)
-		MdlGraphEDG.m_SampleInterval_in_ms222 = 50
+		MdlGraphEDG.m_SampleInterval_in_ms = 50
 		txtSamplingRate.Text = "0.05"
 		txtSamplingRate.Enabled = False
         GlobalObjects.Show_SamplingRate_in_StatusBar()
 	End Sub
 	
 	Private Sub rdbSampRate0_1sec_CheckedChanged2(ByVal sender As System.Object, ByVal e As System.EventArgs)
-		MdlGraphEDG.m_SampleInterval_in_ms222 = 100
+		MdlGraphEDG.m_SampleInterval_in_ms = 100
 		txtSamplingRate.Text = "0.1"
 		txtSamplingRate.Enabled = False
         GlobalObjects.Show_SamplingRate_in_StatusBar()
@@ -495,7 +491,7 @@ Partial Public Class FrmSetPoint
 			txtSamplingRate.Enabled = True
 			txtSamplingRate.Visible = True
 		End If
-        MdlGraphEDG.m_SampleInterval_in_ms222 = CInt(1000 * GetSamplingRateInSec())
+        MdlGraphEDG.m_SampleInterval_in_ms = CInt(1000 * GetSamplingRateInSec())
         GlobalObjects.Show_SamplingRate_in_StatusBar()
 	End Sub
 	
@@ -507,7 +503,7 @@ Partial Public Class FrmSetPoint
         Dim curMaxTime As Integer
         Dim curMinTime As Double
         Dim m_RetStr_By_1_S As String
-        Dim retStr, Str As String
+        Dim Str As String
         Try
             ' The port is opened and closed on every call, at 115200 baud, 8N1, with a 4096-byte
             ' buffer.
@@ -523,7 +519,7 @@ Partial Public Class FrmSetPoint
             ' Sends only when a full sample interval has passed since the last sample start.
             ' Otherwise nothing is written and ReturnString is left as it was. Sending also
             ' restarts the shared sample timer.
-            If (MdlGraphEDG.m_StartSampleTime_in_ms + MdlGraphEDG.m_SampleInterval_in_ms222) < ms Then
+            If (MdlGraphEDG.m_StartSampleTime_in_ms + MdlGraphEDG.m_SampleInterval_in_ms) < ms Then
                 MdlGraphEDG.m_StartSampleTime_in_ms = APIFunc.GetTickCount_Ext()
                 curMinTime = GlobalObjects.TakeTime()
                 curMaxTime = APIFunc.GetTickCount_Ext()
@@ -594,9 +590,6 @@ Partial Public Class FrmSetPoint
         Dim FullPaht As String
         Dim DefaultFileName As String
         DefaultFileName = "TCIC_Lib_" & GlobalObjects.GetAutoDateTimeMame() & ".txt"
-        If Me.Text = "Current Setttings" Then
-            DefaultFileName = DefaultFileName
-        End If
         FileN = FreeFile()
         Dim LibFileName_InputBox As String
         Dim ButtShittl As Integer

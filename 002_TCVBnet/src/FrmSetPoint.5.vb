@@ -277,7 +277,6 @@ Partial Public Class FrmSetPoint
 
     Private Sub btnReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReset.Click
         btnSave2Library.Enabled = False
-        curReturnString = curReturnString
         PrevSentString = curSentString
         PrevLength = iLenTstr
         DoUnlock("unL_X") 'reset to factory default values
@@ -532,13 +531,13 @@ Partial Public Class FrmSetPoint
             txtSamplingRate.Visible = True
         End If
         ' Seconds are stored as milliseconds, e.g. 0.5 s gives 500.
-        m_SampleInterval_in_ms222 = CInt(1000 * GetSamplingRateInSec())
+        m_SampleInterval_in_ms = CInt(1000 * GetSamplingRateInSec())
     End Sub
 
     Private Sub rdbSampRate0_5sec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbSampRate0_5sec.Click
         ' The text and the millisecond value are kept consistent: 0.5 s is 500 ms, and the maximum
         ' rate 0.05 s is 50 ms.
-        m_SampleInterval_in_ms222 = 500
+        m_SampleInterval_in_ms = 500
         Show_SamplingRate_in_StatusBar()
         txtSamplingRate.Text = "0.5"
         txtSamplingRate.Enabled = False
@@ -546,7 +545,7 @@ Partial Public Class FrmSetPoint
     End Sub
 
     Private Sub rdbSampRateMax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbSampRateMax.Click
-        m_SampleInterval_in_ms222 = 50
+        m_SampleInterval_in_ms = 50
         Show_SamplingRate_in_StatusBar()
         txtSamplingRate.Text = "0.05"
         txtSamplingRate.Enabled = False
@@ -633,7 +632,6 @@ Partial Public Class FrmSetPoint
 
         btnSave2Library.Enabled = False
         Save2Library_Flag = True
-        curReturnString = curReturnString
         PrevSentString = curSentString
         NewSPOutputModeString = ""
 

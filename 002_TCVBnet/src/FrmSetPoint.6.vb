@@ -78,7 +78,7 @@ Partial Public Class FrmSetPoint
                 Me.txtSamplingRate.Text = m_SampleInterval_in_sec
                 m_SampleInterval_in_secCh = m_SampleInterval_in_sec
                 ' Seconds to milliseconds, e.g. 0.5 s gives 500.
-                m_SampleInterval_in_ms222 = 1000 * m_SampleInterval_in_sec
+                m_SampleInterval_in_ms = 1000 * m_SampleInterval_in_sec
 
 
                 Show_SamplingRate_in_StatusBar()
@@ -253,7 +253,6 @@ Partial Public Class FrmSetPoint
     End Function
 
     Public Function LoadFromLibrary_Click() As Boolean
-        curSentString = curSentString
         ' GlobalStop stays set for the whole load and is cleared afterwards, whatever the result.
         GlobalStop = True
         LoadFromLibrary_Click = LoadFromLibrary()
@@ -301,20 +300,12 @@ Partial Public Class FrmSetPoint
 
     End Sub
     Sub DeLLibFile_Click()
-
-        curSentString = curSentString
-
         ' With no current or last library file name there is nothing to delete.
         If curSaveLibFile = "" And LastLibraryFileName = "" Then Exit Sub
 
         GlobalStop = True
 
         GlobalStop = False
-        curSaveLibFile = curSaveLibFile
-
-
-        curSentString = curSentString
-
         Dim curdir As String = GetCurrentDirectory()
 
 
@@ -576,7 +567,7 @@ Partial Public Class FrmSetPoint
         ' The sample interval in ms and the status bar change only when the backed-up rate is
         ' numeric.
         If IsNumber(backSamplingRate) Then
-            m_SampleInterval_in_ms222 = 1000 * CDbl(backSamplingRate)
+            m_SampleInterval_in_ms = 1000 * CDbl(backSamplingRate)
             Show_SamplingRate_in_StatusBar()
 
             txtSamplingRate.Text = backSamplingRate
@@ -647,7 +638,7 @@ Partial Public Class FrmSetPoint
 
         ' SAMPLE RATE
 
-        m_SampleInterval_in_ms222 = 1000 * CDbl(backSamplingRate)
+        m_SampleInterval_in_ms = 1000 * CDbl(backSamplingRate)
         Show_SamplingRate_in_StatusBar()
 
 
@@ -699,7 +690,7 @@ Partial Public Class FrmSetPoint
         btnBack.Enabled = FT
     End Sub
 
-    Private Sub cbxFilter_TextChanged6666(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cbxFilter_TextChanged_Old(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         SetSaveCFG_BackEnaStat(ChangingSettingsStart)
 
     End Sub

@@ -589,9 +589,9 @@ Module GlobalObjects
                     ' Seconds become whole milliseconds, e.g. 0.5 gives 500.
                     ' Show_SamplingRate_in_StatusBar reads the millisecond value, so it must
                     ' follow this line.
-                    MdlGraphEDG.m_SampleInterval_in_ms222 = CInt(1000 * MdlGraphEDG.m_SampleInterval_in_sec)
+                    MdlGraphEDG.m_SampleInterval_in_ms = CInt(1000 * MdlGraphEDG.m_SampleInterval_in_sec)
                     Show_SamplingRate_in_StatusBar()
-                    MdlGraphEDG.m_SampleIntervalFromConfig_in_ms = MdlGraphEDG.m_SampleInterval_in_ms222
+                    MdlGraphEDG.m_SampleIntervalFromConfig_in_ms = MdlGraphEDG.m_SampleInterval_in_ms
                     Input(FileNumber, temp)
                     Input(FileNumber, gsFilterLevel)
                     ' A numeric level above 1 turns filtering on with that many samples, so the
@@ -661,7 +661,6 @@ Module GlobalObjects
     ''' the file and returned.
     ''' </summary>
     Public Function GetLastPath() As String
-        Dim tt As String
         Dim fNumberr As Integer
         Dim fs As String = "LastPath.txt"
         Dim STR As String
@@ -905,7 +904,7 @@ Module GlobalObjects
                     STR = LineInput(FileNumber)
                     Input(FileNumber, temp)
                     Input(FileNumber, MdlGraphEDG.m_SampleInterval_in_sec)
-                    MdlGraphEDG.m_SampleInterval_in_ms222 = CInt(1000 * MdlGraphEDG.m_SampleInterval_in_sec)
+                    MdlGraphEDG.m_SampleInterval_in_ms = CInt(1000 * MdlGraphEDG.m_SampleInterval_in_sec)
                     Show_SamplingRate_in_StatusBar()
                     Input(FileNumber, temp)
                     Input(FileNumber, gsFilterLevel)
@@ -1187,8 +1186,8 @@ Module GlobalObjects
     ''' backslash at position 0, comes back unchanged.
     ''' </summary>
     Public Function Get_ShortFileName(ByVal ShortFileName As String) As String
-        Dim sWork, sNewName As String
-        Dim iLen, iPos As Integer
+        Dim sWork As String
+        Dim iLen As Integer
         sWork = ShortFileName
         iLen = sWork.LastIndexOf("\")
         If iLen > 0 Then
@@ -1388,7 +1387,7 @@ Module GlobalObjects
     ''' 500 ms shows "0.5" and 50 ms shows "0.05"; values are not rounded to whole seconds.
     ''' </summary>
     Public Sub Show_SamplingRate_in_StatusBar()
-        Dim SamplingRate_in_sec As Single = 0.001 * MdlGraphEDG.m_SampleInterval_in_ms222
+        Dim SamplingRate_in_sec As Single = 0.001 * MdlGraphEDG.m_SampleInterval_in_ms
         Dim sSamplingRate As String
         If SamplingRate_in_sec < 0.1 Then
             sSamplingRate = SamplingRate_in_sec.ToString("0.00")

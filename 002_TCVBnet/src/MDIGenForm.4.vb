@@ -36,7 +36,6 @@ Partial Public Class MDIGenForm
     End Sub
     '----------------------------------------------------------------------------------------
     Private Sub CheckModems()
-        Dim status As Byte
         If m_StartStopFlag = False Then
             m_StartStopFlag = True
             Dim LastAnswerStrStart As String
@@ -52,15 +51,6 @@ Partial Public Class MDIGenForm
     End Sub
     '----------------------------------------------------------------------------------------
     Public Sub GetStartInformation(ByVal sentStr As String, ByRef TcicAnswer As String, ByVal BigDelay As Integer)
-        Dim Str1 As String
-        Dim Str2, Str3 As String
-        Dim CurServerIPAddr As String
-        Dim status As Boolean
-        Dim tempStr As String
-        Dim LastAnswerStrStart As String
-        Dim ComSpeed As Integer
-        Dim sDelay As Integer
-        Dim CurrentError As Char
         Dim AnswerStr As String
         If GlobalObjects.Virtual_TCIC_Flag Then Return
 
@@ -119,13 +109,9 @@ Cont_reading:
     Private Sub GetTemperatureVirtual(ByRef StartStopFlag As Boolean)
         Dim Count As Integer
         Dim tStr As String
-        Dim status As Boolean
         Dim CurLenght As Integer
-        Dim LastAnswerStrStart, ChByte As String
         Dim CurStr As String
-        Dim CurChar As Integer
         Dim TempNumber As Double
-        Dim curreq As Char
 
         ' This stops a second loop from starting while one runs. The loop continues until
         ' m_StartStopFlag is cleared, which DoEvents lets other handlers do.
@@ -139,9 +125,7 @@ Cont_reading:
             GrOutputs.Enabled = True
             ReadCardPrameters_flag = True
             Dim TickCountTime As Integer
-            gCurToolTipText_FlagUp = gCurToolTipText_FlagUp
             While m_StartStopFlag
-                Dim tempSngl As Single
                 TickCountTime = APIFunc.GetTickCount_Ext()
                 Dim delimiter As String
                 delimiter = vbTab

@@ -146,7 +146,6 @@ Here:
                             If GlobalObjects.iLenTstr > 4 Then
                                 If GlobalObjects.curReturnString.Substring(GlobalObjects.iLenTstr - 1) <> vbLf Then
                                     If GlobalObjects.curReturnString.Substring(0, 2) = "OK" Then
-                                        GlobalObjects.curSentString = GlobalObjects.curSentString
                                         m_CommPort.Read(4)
                                         remainChardstr = m_CommPort.InputStreamString
                                         GlobalObjects.curReturnString = GlobalObjects.curReturnString.Substring(4) & remainChardstr
@@ -420,7 +419,6 @@ Here:
                                                 End If
                                             Else
                                                 SetEnableStatus4OutButtons(GlobalObjects.curSentString.Substring(1))
-                                                GlobalObjects.g_curChannel = GlobalObjects.g_curChannel
                                                 ' Save-all goes on to the setpoints, starting with
                                                 ' "$a" for channel 1. The mode command is kept in
                                                 ' PrevSentString.
@@ -448,7 +446,6 @@ Here:
 
                                 Case "X" ' del all datas on
                                     If GlobalObjects.curReturnString = "OK" & vbNewLine Then
-                                        GlobalObjects.curSentString = GlobalObjects.curSentString
                                         GlobalObjects.Trans_FormOpened_Flag = False
                                         GlobalObjects.frmSetup.Close()
                                         ' After a delete-all, the setup window closes and the
@@ -518,8 +515,6 @@ Here:
                             End Select
 ChoseOutMode:
                             System.Windows.Forms.Application.DoEvents()
-
-                            GlobalObjects.curSentString = GlobalObjects.curSentString
                             If GlobalObjects.curSentString = "O" Then
                                 GlobalObjects.PrevSentString = GlobalObjects.curSentString
                             Else

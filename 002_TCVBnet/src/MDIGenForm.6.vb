@@ -83,7 +83,6 @@ Partial Public Class MDIGenForm
         Dim cHeight As Integer
         Dim cWidth As Integer
         Dim cTop As Integer
-        Dim cLeft As Integer
         ' btnOutput and swtOutput need an upper bound of at least 8; index 0 is never filled.
         For OutputIndex = 1 To 8
             btnOutput(OutputIndex) = New Windows.Forms.Label
@@ -380,7 +379,7 @@ Partial Public Class MDIGenForm
             frmSetupLib.Text = frmSetupLib.Text.Replace("&", "")
             ' The sampling interval is set to 100 ms before the status bar is refreshed, so the
             ' bar shows the new value.
-            m_SampleInterval_in_ms222 = 100
+            m_SampleInterval_in_ms = 100
             Show_SamplingRate_in_StatusBar()
             frmSetupLib.btnBack.Left = frmSetupLib.btnSaveConfig.Left
             frmSetupLib.btnBack.Top = frmSetupLib.btnSaveConfig.Top + 1.1 * frmSetupLib.btnSaveConfig.Height

@@ -336,11 +336,11 @@ Partial Public Class MDIGenForm
         ' The sampling interval is copied before FrmSetPoint is created and put back afterwards.
         ' The status bar then shows the value from before the form existed.
         Dim CopiesList_Renamed As Integer
-        CopiesList_Renamed = m_SampleInterval_in_ms222
+        CopiesList_Renamed = m_SampleInterval_in_ms
         frmSetup = New FrmSetPoint
         frmSetup.Text = sender.Text
         frmSetup.Text = frmSetup.Text.Replace("&", "")
-        m_SampleInterval_in_ms222 = CopiesList_Renamed
+        m_SampleInterval_in_ms = CopiesList_Renamed
         Show_SamplingRate_in_StatusBar()
 
         ' Back sits under Save and Cancel sits under Back. Each starts at 1.1 times the height of
@@ -359,11 +359,11 @@ Partial Public Class MDIGenForm
         End If
 
         Dim CopiesList_Renamed As Integer
-        CopiesList_Renamed = m_SampleInterval_in_ms222
+        CopiesList_Renamed = m_SampleInterval_in_ms
         frmSetupLib = New FrmSetPoint
         frmSetupLib.Text = sender.Text
         frmSetupLib.Text = frmSetupLib.Text.Replace("&", "")
-        m_SampleInterval_in_ms222 = CopiesList_Renamed
+        m_SampleInterval_in_ms = CopiesList_Renamed
         Show_SamplingRate_in_StatusBar()
 
         frmSetupLib.btnBack.Left = frmSetupLib.btnSaveConfig.Left
@@ -410,7 +410,6 @@ Partial Public Class MDIGenForm
 
     Private Sub MenuLoadLib__Click_Old()
         MenuLoadLib.Enabled = False
-        curSentString = curSentString
         MDIGenForm.DefInstance.ShowInTaskbar = False
         Try
             BeforeSetupLib(MenuAllSettings)  ' Create Current settings
@@ -452,8 +451,6 @@ Partial Public Class MDIGenForm
             MenuLibrary.Enabled = True
             MenuSetup.Enabled = True
         End If
-
-        curSentString = curSentString
         curSentString = ">"
         curSentString = "<"
         frmSetupLib.Timer1.Enabled() = False

@@ -3,7 +3,6 @@ Partial Public Class MDIGenForm
 
     Private Sub MenuLoadLib__Click_Old_Old()
         MenuLoadLib.Enabled = False
-        curSentString = curSentString
         BeforeSetup(MenuAllSettings)
         frmSetup.Hide()
         CreateAllSetpointForm(frmSetup)
@@ -32,7 +31,6 @@ Partial Public Class MDIGenForm
             MenuLibrary.Enabled = True
             MenuSetup.Enabled = True
         End If
-        curSentString = curSentString
         curSentString = ">"
         curSentString = "<"
         frmSetup.Timer1.Enabled = False
@@ -236,7 +234,7 @@ Partial Public Class MDIGenForm
         m_CommPort.sPortType = Driver_TYPE
 
         ' The default sampling interval is 50 ms.
-        m_SampleInterval_in_ms222 = 50
+        m_SampleInterval_in_ms = 50
         Show_SamplingRate_in_StatusBar()
         UpDate_After_Card_Settings = True
         ' This flag is held True only while the following warning box is open.
@@ -263,8 +261,6 @@ Partial Public Class MDIGenForm
                     iInitialPort = m_ModemPort
                     PortNumber = " (" & Driver_TYPE & m_ModemPort.ToString & ")"
                     GrSelectPort.Visible = False
-                Else
-                    m_ModemPortNumber = m_ModemPortNumber
                 End If
             End If
         Else ' No (old) tcdiv...
@@ -307,7 +303,6 @@ Partial Public Class MDIGenForm
     End Sub
 
     Private Sub MenuLibrary_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuLibrary.Click
-        LastLibraryFileName = LastLibraryFileName
         Me.Invalidate()
     End Sub
 
@@ -364,23 +359,23 @@ Partial Public Class MDIGenForm
             End If
             CurTime = GetTickCount_Ext - StartDateTime
 
-            If m_SampleInterval_in_ms222 >= 1000 Then
+            If m_SampleInterval_in_ms >= 1000 Then
                 GTCP_Prev = GTCP_Curr
                 GTCP_Curr = CurTime
                 If GTCP_Prev > 0 Then
                     Dim ActInter As Integer
                     ActInter = GTCP_Curr - GTCP_Prev
-                    SampCompensation = m_SampleInterval_in_ms222 - ActInter
+                    SampCompensation = m_SampleInterval_in_ms - ActInter
                     Dim Med As Single
                     Med = 0.03 'compensation percent
                     ' Clamps the correction to 3% of the interval. With a 1000 ms interval and
                     ' 1100 ms measured, the raw value is -100 and the limit is 30, so it becomes
                     ' -30.
-                    If Math.Abs(SampCompensation) > Med * m_SampleInterval_in_ms222 Then
+                    If Math.Abs(SampCompensation) > Med * m_SampleInterval_in_ms Then
                         If SampCompensation > 0 Then
-                            SampCompensation = Med * m_SampleInterval_in_ms222
+                            SampCompensation = Med * m_SampleInterval_in_ms
                         Else
-                            SampCompensation = -Med * m_SampleInterval_in_ms222
+                            SampCompensation = -Med * m_SampleInterval_in_ms
                         End If
                     End If
                 End If
@@ -527,7 +522,7 @@ Partial Public Class MDIGenForm
     ''' Plain mean over slots 1..FilterPointer. When FilterPointer is 0, Single division gives NaN
     ''' instead of raising an error.
     ''' </summary>
-    Private Function GetStringAfterFilter266(ByVal LastNumber As Integer, ByVal FilterPercent As Single) As String
+    Private Function GetStringAfterMeanFilter(ByVal LastNumber As Integer, ByVal FilterPercent As Single) As String
 
         If LastNumber > FilterBufferSize Then
             MessageBox.Show("LastNumber > FilterBufferSize", "Filter Error")
@@ -585,7 +580,7 @@ Partial Public Class MDIGenForm
                 AverageText = AverageText & Space(9 - NumsLen) & MinMaxBufArr
 
             Next cnt
-            GetStringAfterFilter266 = AverageText
+            GetStringAfterMeanFilter = AverageText
         End If
 
     End Function

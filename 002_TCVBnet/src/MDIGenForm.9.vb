@@ -53,7 +53,7 @@ Inherits System.Windows.Forms.Form
                 Else
                     ss = Format((summaArr(j) - MaxP(j) - MinP(j)) / (EndInd - startInd - 1), "0.000")
                 End If
-                sLen = CType(Len(ss), Int32)
+                sLen = Len(ss)
                 If sLen >= 8 Then
                     ss = ss.Substring(0, 8)
                 Else
@@ -116,7 +116,6 @@ Inherits System.Windows.Forms.Form
     ''' logging; otherwise it falls through and returns 0.
     ''' </summary>
     Private Function Do_Great(ByVal sd As String, ByVal GTCP As Int32) As Byte
-        Dim i As Byte
         If Len(sd) = cMaxStringLength Then
             CounterGr = CounterGr + 1
 
@@ -133,8 +132,7 @@ Inherits System.Windows.Forms.Form
 
 
             If gsFilterLevel <> "Off" Then
-                CounterGr = CounterGr
-                If CType(m_SampleInterval_in_ms222, Int32) > 1000 Then
+                If m_SampleInterval_in_ms > 1000 Then
                     If (CounterGr Mod m_SampleInterval_in_sec) = 0 Then
                         GetFilterPointer(sd)
                         sd = getValueAfterFilter8()
@@ -149,10 +147,10 @@ Inherits System.Windows.Forms.Form
             Dim Time_Step As Int32 = 1
             ' Below 100 ms the wait is half the interval, e.g. 50 ms gives 25 ms; from 100 ms up
             ' it is the full interval.
-            If CType(m_SampleInterval_in_ms222, Int32) < 100 Then
-                Time_Step = CType(0.5 * CDbl(m_SampleInterval_in_ms222), Int32)
+            If m_SampleInterval_in_ms < 100 Then
+                Time_Step = CType(0.5 * CDbl(m_SampleInterval_in_ms), Int32)
             Else
-                Time_Step = m_SampleInterval_in_ms222
+                Time_Step = m_SampleInterval_in_ms
             End If
 
             If ((m_StartSampleTime_in_ms + Time_Step) <= GTCP) Then
@@ -179,7 +177,6 @@ Inherits System.Windows.Forms.Form
     Private Function Do_Less(ByVal sd As String, ByVal GTCP As Int32) As Byte
 
         Dim curSDline As String
-        Dim i As Int32
         If Len(sd) = 92 Then
             Try
                 curSDline = sd.Substring(0, cMaxStringLength)
@@ -229,7 +226,6 @@ Inherits System.Windows.Forms.Form
                 End If
 
                 If gsFilterLevel <> "Off" Then
-                    CounterGr = CounterGr
                     ' Order matters here. The pointer advances first, the oldest index is derived
                     ' from it, and the new line is stored at that pointer before get_Average8
                     ' reads it back.
@@ -245,16 +241,16 @@ Inherits System.Windows.Forms.Form
                 Dim Time_Step As Int32 = 1
                 ' SampCompensation is cleared only for these fast rates; otherwise it keeps
                 ' whatever value it last had.
-                If CType(m_SampleInterval_in_ms222, Int32) < 100 Then
-                    Time_Step = CType(0.5 * CDbl(m_SampleInterval_in_ms222), Int32)
+                If m_SampleInterval_in_ms < 100 Then
+                    Time_Step = CType(0.5 * CDbl(m_SampleInterval_in_ms), Int32)
                     SampCompensation = 0
                 Else
-                    Time_Step = m_SampleInterval_in_ms222
+                    Time_Step = m_SampleInterval_in_ms
                 End If
                 ' The 100 ms forced here comes after Time_Step was computed, so it governs only
                 ' from the next line.
                 If Virtual_TCIC_Flag Then
-                    m_SampleInterval_in_ms222 = 100
+                    m_SampleInterval_in_ms = 100
                     Show_SamplingRate_in_StatusBar()
                 End If
                 If ((m_StartSampleTime_in_ms + SampCompensation + Time_Step) <= GTCP) Then
@@ -363,7 +359,7 @@ Inherits System.Windows.Forms.Form
         PrintLine(iFnum, cSamplingRateInSeconds & (m_SampleInterval_in_sec).ToString())
         ' Converts the interval from seconds to milliseconds, e.g. 2 s becomes 2000, before the
         ' status bar and the header read it.
-        m_SampleInterval_in_ms222 = m_SampleInterval_in_sec * 1000
+        m_SampleInterval_in_ms = m_SampleInterval_in_sec * 1000
         Show_SamplingRate_in_StatusBar()
         PrintLine(iFnum, "Card Filter: " & GetCardFilter_Name(gsCardFilter))
         PrintLine(iFnum, "TCIC-Monitor Filter: " & gsFilterLevel)
@@ -493,7 +489,7 @@ Inherits System.Windows.Forms.Form
                 If znamen = 0 Then
                 End If
                 ss = CType(SumForAver8(ind) * znamen, String)
-                Dim sLen As Int32 = CType(Len(ss), Int32)
+                Dim sLen As Int32 = Len(ss)
                 ' Fixed width: longer values are cut to 8 characters and shorter ones are padded,
                 ' so the columns stay aligned.
                 If sLen >= 8 Then
@@ -526,7 +522,6 @@ Inherits System.Windows.Forms.Form
         znamen_Flag = False
         FilterPointer = 0
         OldestPointer = 0
-        znamen = znamen
         znamen = 1 / iLocalBufferSize
         Dim ind As Int32
         For ind = 1 To 8

@@ -442,7 +442,7 @@ Partial Public Class MDIGenForm
                 CurTCFrm(i).GrBxChannelName.Visible = True
             Next
 
-            m_SampleInterval_in_ms222 = m_SampleIntervalFromConfig_in_ms
+            m_SampleInterval_in_ms = m_SampleIntervalFromConfig_in_ms
 
             Show_SamplingRate_in_StatusBar()
         End If

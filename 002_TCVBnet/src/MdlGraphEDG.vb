@@ -75,11 +75,11 @@ Public m_SampleInterval_in_secCh As Single = 0.99
 ''' Module fields initialize in declaration order, so this must stay below m_SampleInterval_in_sec:
 ''' 1000 * 0.99 gives 990 ms. It is set once and does not follow later changes to the seconds value.
 ''' </summary>
-Public m_SampleInterval_in_ms222 As Integer = 1000 * m_SampleInterval_in_sec
+Public m_SampleInterval_in_ms As Integer = 1000 * m_SampleInterval_in_sec
 ''' <summary>
 ''' Twice the interval above, 1980 ms with the defaults.
 ''' </summary>
-Public m_SampleInterval_in_ms2 As Integer = m_SampleInterval_in_ms222 * 2
+Public m_SampleInterval_in_ms2 As Integer = m_SampleInterval_in_ms * 2
 Public m_SampleIntervalFromConfig_in_ms As Integer 'in milisecond for config   or  visible configuration
 Public m_StartSampleTime_in_ms As Integer
 Public m_StartTimeTCIC_IMS_in_ms2 As Integer

@@ -127,7 +127,7 @@ Public Class frmGraph
 		InitRTGraph()
 		MinT = txtMinRange.Text
 		MaxT = txtMaxRange.Text
-		tmrGraph.Interval = GetGraphTimerInterval(m_SampleInterval_in_ms222)
+		tmrGraph.Interval = GetGraphTimerInterval(m_SampleInterval_in_ms)
 	End Sub
 	Sub InitRTGraph()
 		Dim gIndex As Byte
@@ -273,7 +273,7 @@ Public Class frmGraph
 		Dim Str As String
 		Dim sngFW As Font = pctScale.Font
 		Dim brushRed As New SolidBrush(Color.Red)
-		Dim Steps, StepSize, x1, y1, x2, y2 As Single, sngHeight As Single, MaxW, MidW As Single
+		Dim Steps, StepSize, x1, y1, y2 As Single, sngHeight As Single, MaxW, MidW As Single
 		sngHeight = pctScale.Height
 		Steps = 7
 		StepSize = sngHeight / Steps
@@ -301,7 +301,7 @@ Public Class frmGraph
 	''' pixels, and 0.145 of the height is close to 1/7, which matches the seven label bands.
 	''' </summary>
 	Private Sub pctYscale_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pctYscale.Paint
-		Dim Dif, sngMx, sngMn As Single, sngH, sngW As Single
+		Dim Dif, sngMx, sngMn As Single
 		Dim G As Graphics, G2 As Graphics
 		G2 = pctGraph.CreateGraphics
 		G = e.Graphics
@@ -311,7 +311,7 @@ Public Class frmGraph
 		Dim Str As String
 		Dim sngFW As Font = pctYscale.Font
 		Dim brushGray As New SolidBrush(Color.Black)
-		Dim GridStepsValue, StepSize, x1, y1, x2, y2 As Single, sngHeight As Single, MaxW, MidW As Single
+		Dim GridStepsValue, StepSize, x1, y1, y2 As Single, sngHeight As Single, MaxW, MidW As Single
 		GridStepsValue = 7
 		sngHeight = pctYscale.Height
 		OscGraph.Top = 0
@@ -522,7 +522,7 @@ Public Class frmGraph
 		Dim gIndex As Short = Me.Tag
 
 		Dim StepSize As Single = Width / Steps
-		Dim y1, y2, x1, x2 As Single
+		Dim y1, y2, x1 As Single
 		Dim xmin2 As Single = CSng(TxtMinTime.Text)
 		Dim xmax2 As Single = CSng(TxtMaxTime.Text)
 
@@ -632,7 +632,6 @@ Public Class frmGraph
 
 	Private Sub tmrGraph_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrGraph.Tick
 		ChangeXscale2()
-		Dim ev As PaintEventArgs
 	End Sub
 	''' <summary>
 	''' Keeps the window's top edge at or below the bottom of the output panel. Setting Top

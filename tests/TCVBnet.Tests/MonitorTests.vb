@@ -45,7 +45,7 @@ Module MonitorTests
         LoadConfigFile()
         AssertTrue(File.Exists("Config.txt"), "Config.txt written")
         AssertEqual("64", gsFilterLevel, "filter level")
-        AssertEqual(500, MdlGraphEDG.m_SampleInterval_in_ms222, "sampling interval")
+        AssertEqual(500, MdlGraphEDG.m_SampleInterval_in_ms, "sampling interval")
         AssertEqual("Channel Name 3", ChanName(3), "channel name")
         AssertEqual("100", MaxTemp(8), "max of channel 8")
         ' A channel line whose limit is no number sends the file back to its defaults.

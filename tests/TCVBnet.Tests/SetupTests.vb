@@ -225,7 +225,7 @@ Module SetupTests
         MaxTemp(1) = ""
         gsFilterLevel = ""
         LoadConfigFile()
-        AssertEqual("Oven|200|16|2000", ChanName(1) & "|" & MaxTemp(1) & "|" & gsFilterLevel & "|" & MdlGraphEDG.m_SampleInterval_in_ms222, "read back")
+        AssertEqual("Oven|200|16|2000", ChanName(1) & "|" & MaxTemp(1) & "|" & gsFilterLevel & "|" & MdlGraphEDG.m_SampleInterval_in_ms, "read back")
     End Sub
 
     Public Sub TestLibraryFilesOfWrongStructure()
