@@ -152,7 +152,7 @@ Public Class Current_TC_Form
         ' Tag must convert to Byte in the range 0 to 8, because the string has 9 characters.
         ' Larger values make Substring throw, and 0 selects the leading space.
         tg = CType(sender.tag, Byte)  'logical tag of graph Control
-        curMeterStr = " TCIC-IMS".Substring(tg, 1)
+        curMeterStr = TCIC_IMS.Substring(tg, 1)
 
         Dim CoverSolidBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Red)
         Dim TextSolidBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Yellow)

@@ -79,7 +79,7 @@ Partial Public Class FrmRS485AddressesWindow
             ' before reopening at 115200 baud, 8 data bits, no parity, 1 stop bit.
             m_RS485Port.Close()
 
-            Call m_RS485Port.Open(port, 115200, 8, COMport_DirectUSB.DataParity.Parity_None, _
+            Call m_RS485Port.Open(port, cBaudRate, 8, COMport_DirectUSB.DataParity.Parity_None, _
                   COMport_DirectUSB.DataStopBit.StopBit_1, 72)
 
             ' The colon and the address letter are sent as separate writes 10 ms apart, then "V"

@@ -1,8 +1,5 @@
 Imports System.Drawing.Printing
-Imports CrystalDecisions.Shared
-Imports CrystalDecisions.ReportSource
 
-Imports IMSSwitch.IMSSwitchClass
 Imports System.Math
 Partial Public Class FrmSetPoint
     Inherits System.Windows.Forms.Form

@@ -287,7 +287,7 @@ Partial Public Class FrmSetPoint
         Dim Output As Integer
         Dim i_Ch As Integer
         Dim TempStr As String
-        Dim strFileName As String = "Config.txt"
+        Dim strFileName As String = csConfig_txt
 
 
         Output = FreeFile()
@@ -334,7 +334,7 @@ Partial Public Class FrmSetPoint
                     gsFilterLevel = "Off"
                 End If
             End If
-            PrintLine(Output, "Caption TCType MinTemp MaxTemp OutputMode ")
+            PrintLine(Output, sConfigCaption)
 
             For i_Ch = 1 To 8
                 ' Decimal commas become dots so the file holds numbers like "12.5" whatever the

@@ -507,7 +507,7 @@ Partial Public Class FrmSetPoint
         Try
             ' The port is opened and closed on every call, at 115200 baud, 8N1, with a 4096-byte
             ' buffer.
-            m_CommPort.Open(m_ModemPort, 115200, 8, COMport_DirectUSB.DataParity.Parity_None, COMport_DirectUSB.DataStopBit.StopBit_1, 4096)
+            m_CommPort.Open(m_ModemPort, cBaudRate, 8, COMport_DirectUSB.DataParity.Parity_None, COMport_DirectUSB.DataStopBit.StopBit_1, 4096)
 
             k = 0
             j = 0

@@ -101,7 +101,7 @@ Partial Public Class FrmSetPoint
                         CalValue = Convert.ToDouble(txtCalibration.Text)
                         ' Only an in-range value becomes the revert point for non-numeric input
                         ' and for leaving the box.
-                        If CalValue >= 1.2375 And CalValue <= 1.2625 Then 'if OK, save in OldText
+                        If CalValue >= c_Calib_Min And CalValue <= c_Calib_Max Then 'if OK, save in OldText
                             oldText = txtCalibration.Text
                             OldCalibration = txtCalibration.Text
                             FlashFlag = False
@@ -614,7 +614,7 @@ Partial Public Class FrmSetPoint
 
     Private Sub txtCalibration_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCalibration.LostFocus
         ' Leaving the box with an out-of-range value restores the last accepted text.
-        If CDbl(txtCalibration.Text) < 1.2375 Or CDbl(txtCalibration.Text) > 1.2625 Then
+        If CDbl(txtCalibration.Text) < c_Calib_Min Or CDbl(txtCalibration.Text) > c_Calib_Max Then
             txtCalibration.Text = oldText
         End If
     End Sub

@@ -1,6 +1,5 @@
 #Region "Imports"
 Imports System.IO.Ports
-Imports IMSUSBDevice
 Imports System.Math
 Imports System.ComponentModel
 

@@ -279,7 +279,7 @@ Module GlobalObjects
 
     Public g_SP_OnMax_Err_Flag(MaxNumberOfChannels) As Boolean
     Public g_SP_OffMin_Err_Flag(MaxNumberOfChannels) As Boolean
-    Public iLenTstr As Integer = 72
+    Public iLenTstr As Integer = cLenTstr
     Public NewSPOutputModeString As String
     Public Save2CardAllSetings_Flag As Boolean = False
     Public Fast_SAving_On_Card_Flag As Boolean = 0
@@ -1252,10 +1252,9 @@ Module GlobalObjects
             Case "T", "n" 'Digital, 10 bytes
                 Return (10)
 
-            ' 72 equals cLenTstr, which is eight 9-character fields as sliced in
-            ' SendLoSPvalueToSetupForm.
+            ' Eight 9-character fields, as sliced in SendLoSPvalueToSetupForm.
             Case "s", "S"  'FULL STRING SEND
-                Return (72)
+                Return (cLenTstr)
 
             Case "V"  'Digital, 12 bytes
                 Return (12)

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports IMSSwitch.IMSSwitchClass
 Imports System.Threading
 
 Imports System.Security.Permissions
@@ -83,17 +82,17 @@ Partial Public Class MDIGenForm
         chkShowDateTime4eR.Left = btnStartSave2file.Left
         chkShowDateTime4eR.Height = 0.24 * GrOutputs.Height
         chkShowDateTime4eR.Width = btnStartSave2file.Width
-        chkShowDateTime4eR.Text = "Show Date-Time"
-        toolTip1.SetToolTip(Me.chkShowDateTime4eR, "Show Date-Time for each Sampling")
+        chkShowDateTime4eR.Text = csShowDateTime4ER_Short
+        toolTip1.SetToolTip(Me.chkShowDateTime4eR, csShowDateTime4ER)
         chkShowDateTime4eR.Visible = True
 
         chkShowTimeMS4eR.Top = chkShowDateTime4eR.Top + chkShowDateTime4eR.Height + 1
         chkShowTimeMS4eR.Left = btnStartSave2file.Left
         chkShowTimeMS4eR.Height = chkShowDateTime4eR.Height
         chkShowTimeMS4eR.Width = btnStartSave2file.Width
-        chkShowTimeMS4eR.Text = "Show Timer (ms.)"
+        chkShowTimeMS4eR.Text = csShowTimeMS4ER_Short
         chkShowTimeMS4eR.Visible = True
-        toolTip1.SetToolTip(Me.chkShowTimeMS4eR, "Show Timer (ms.) for each Sampling")
+        toolTip1.SetToolTip(Me.chkShowTimeMS4eR, csShowTimeMS4ER)
 
         AnalogClock1.BringToFront()
         AnalogClock1.Left = btnStartSave2file.Width + btnStartSave2file.Left + 2
@@ -140,7 +139,7 @@ Partial Public Class MDIGenForm
                 ' A numeric reply to "r" counts as valid only from 1.2375 to 1.2625, which is 1.25
                 ' plus or minus 0.0125. For example 1.25 leaves the loop at the Else below, while
                 ' 1.23 asks whether to initialize the card.
-                If xx < 1.2375 Or xx > 1.2625 Then
+                If xx < c_Calib_Min Or xx > c_Calib_Max Then
                     Msg = "Some Card parameters are not defined" & ControlChars.CrLf & _
                              "Would you like to initialize the card (attempt #" + (ii + 1).ToString + " of 3)? "
 
@@ -196,15 +195,15 @@ Partial Public Class MDIGenForm
 
         GetStartInformation("V", cCompare, 50)
         If cCompare.Length > 9 Then
-            If cCompare.Substring(0, 6) = "TCIC V" Then
-                Me.Text = cCompare.Substring(0, 4) & "-MONITOR V3.11, Card-Version " & cCompare.Substring(4, 6) & PortNumber
+            If cCompare.Substring(0, 6) = c_TCIC_V Then
+                Me.Text = cCompare.Substring(0, 4) & "-MONITOR " & cAppVersionPlusCardV & cCompare.Substring(4, 6) & PortNumber
                 ' For a reply "TCIC V2.05", Substring(6, 4) is "2.05", so k is 205. The title gets
                 ' " V2.05" from Substring(4, 6). Both calls need the 10 characters checked above.
                 k = 100.0 * CDbl(cCompare.Substring(6, 4))
 
                 ' The minimum also works out to 205, so card versions below 2.05 end the
                 ' application.
-                If k < CInt(CDbl(CSng(100 * CSng("2.05")))) Then
+                If k < CInt(100 * CSng(cSupportCardVersion)) Then
                     MessageBox.Show("This TCIC-Monitor does not support Card-Version less than 2.05" & ControlChars.CrLf _
                                    + "Program terminates.", "Attention!!!", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                     Do_End_Application()
@@ -356,7 +355,7 @@ Partial Public Class MDIGenForm
 
         MySleep(100)
         Dim cInput, cCompare As String
-        GetStartInformation(":a", cInput, 100)
+        GetStartInformation(c_aColon, cInput, 100)
         GetStartInformation("z", cInput, 100)
         ' Only the first character of the reply to "z" is read. "a" needs nothing more, "b" is
         ' followed by ":c", and anything else is followed by ":b". The function returns True on
@@ -490,13 +489,13 @@ Partial Public Class MDIGenForm
 
 
         StartSave2File_Flag = True
-        btnStartSave2file.Text = "Stop Save to File"
+        btnStartSave2file.Text = cStopSave2file
         btnStartSave2file.FaceColor = System.Drawing.Color.Lime
         btnStartSave2file.ActiveLedColor = System.Drawing.Color.Lime
 
         btnStartSave2file.HighlightColor = System.Drawing.Color.Lime
-        toolTip1.SetToolTip(Me.btnStartSave2file, "Data now saved to the file")
-        MDI_ToolTip(0) = "Data now saved to the file"
+        toolTip1.SetToolTip(Me.btnStartSave2file, csdataAreSaving)
+        MDI_ToolTip(0) = csdataAreSaving
         cColor = btnStartSave2file.FaceColor
         ' SS2Ffc keeps the color's ToString text, for example "Color [Lime]".
         SS2Ffc = cColor.ToString
@@ -533,13 +532,13 @@ Partial Public Class MDIGenForm
         btnStartSave2file.BackColor = System.Drawing.SystemColors.Control
         btnStartSave2file.FaceColor = System.Drawing.SystemColors.Control
         btnStartSave2file.HighlightColor = System.Drawing.SystemColors.Control
-        btnStartSave2file.Text = "Start Save to File"
+        btnStartSave2file.Text = cStartSave2file
         toolTip1.SetToolTip(Me.btnStartSave2file, "")
         MDI_ToolTip(0) = ""
         btnStartSave2file.LedShape = NineRays.Win.Widgets.ShapeKinds.TopLight
         ' The trailer lines must be written before FileClose, while iFnum is still open.
         PrintLine(iFnum, cStopDateANDtime & Date.Now.ToString)
-        PrintLine(iFnum, "Application Version: " & ("V3.11, Card-Version ").Trim() & _
+        PrintLine(iFnum, "Application Version: " & cAppVersionPlusCardV.Trim() & _
                                    ": " & sBoardVersion & ".")
 
 

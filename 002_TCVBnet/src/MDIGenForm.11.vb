@@ -28,7 +28,7 @@ Partial Public Class MDIGenForm
         MenuCardAddress.Enabled = False
         MenuInputSettings.Enabled = False
         ' Substring(0, 6) keeps "V3.11,", so the title reads "TCIC-MONITOR V3.11, DEMO Mode".
-        Me.Text = "TCIC-MONITOR " & "V3.11, Card-Version ".Substring(0, 6) & " DEMO Mode"
+        Me.Text = cApplName & " " & cAppVersionPlusCardV.Substring(0, 6) & " DEMO Mode"
         MenuLibrary.Enabled = False
 
         For k As Integer = 1 To 8

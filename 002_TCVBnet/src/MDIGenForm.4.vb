@@ -90,7 +90,7 @@ Cont_reading:
                 End While
             Catch ex As Exception
                 Dim mess As String = ex.Message
-                If mess = "Read Error: Timeout error" Then
+                If mess = cRead_Error_Timeout_error Then
                 End If
             End Try
             status2 = txtStatus.Text
@@ -248,7 +248,7 @@ Cont_read:
                 ' A virtual line is always 92 characters: eight 8-character fields with a tab each
                 ' make 72, then the 17-character trailer, a tab and CR LF add 20. Any other length
                 ' rebuilds the line.
-                If (CurLenght <> 92) Then GoTo Cont_read
+                If (CurLenght <> cLSL) Then GoTo Cont_read
                 ' Do_Less receives the tick count taken before the line was built.
                 Call Do_Less(tStr, TickCountTime)
                 GlobalObjects.MySleep((ciCurTimeMSSize2))

@@ -112,7 +112,7 @@ Here:
                     ' once, and restarts the cycle. ":a" went out as "<" (GetReturnStringLength);
                     ' its data line is dropped, or the read for "z" would take its first byte.
                     If GlobalObjects.CardAddress_Form Then
-                        GlobalObjects.curSentString = ":a"
+                        GlobalObjects.curSentString = c_aColon
                         GlobalObjects.MySleep(150)
                         GlobalObjects.curSentString = "z"
                         GlobalObjects.MySleep(150)
@@ -269,13 +269,13 @@ Here:
                                     GlobalObjects.curSentString = "S"
                                     ' The "S" and "s" replies are read as 72 characters. "s" does
                                     ' not set a length, so the "r" read also uses 72.
-                                    GlobalObjects.iLenTstr = 72
+                                    GlobalObjects.iLenTstr = cLenTstr
 
                                 Case "S"
                                     GlobalObjects.SendUpSPvalueToSetupForm(GlobalObjects.curReturnString)
                                     SendVar2MDIGenForm()
                                     GlobalObjects.curSentString = "s"
-                                    GlobalObjects.iLenTstr = 72
+                                    GlobalObjects.iLenTstr = cLenTstr
 
                                 Case "s"
                                     GlobalObjects.SendLoSPvalueToSetupForm(GlobalObjects.curReturnString)
@@ -303,7 +303,7 @@ Here:
                                     sBoardVersionName = GlobalObjects.curReturnString.Substring(0, 4)
                                     sBoardVersion = GlobalObjects.curReturnString.Replace(c_CRLF, "").Replace(vbCr, "")
 
-                                    Me.Text = sBoardVersionName & "-MONITOR V3.11, Card-Version " & GlobalObjects.curReturnString.Substring(4) & PortNumber & Detected_Driver
+                                    Me.Text = sBoardVersionName & "-MONITOR " & cAppVersionPlusCardV & GlobalObjects.curReturnString.Substring(4) & PortNumber & Detected_Driver
                                     Me.Text = Me.Text.Replace(c_CRLF, "")
 
                                     For c_index = 1 To 8
@@ -529,7 +529,7 @@ ChoseOutMode:
                         Dim accumulMsgStr, timeoutErrorString, tString As String
                         tString = eX.ToString()
                         accumulMsgStr = eX.Message
-                        timeoutErrorString = "Read Error: Timeout error"
+                        timeoutErrorString = cRead_Error_Timeout_error
                         ' A timeout after some data is ignored. With no data at all, except for
                         ' "X", the first failure calls Do_End_Application and a second one stops
                         ' polling and closes the port.
@@ -603,7 +603,7 @@ ChoseOutMode:
             m_CommPort.Close() 'close port
             ' Only a failed one-byte write, such as the first command character, ends the
             ' application. Any other exception only closes the port and returns.
-            If ex.Message = "Write Error - Bytes Written 0 of 1" Then
+            If ex.Message = cErrWrite_Error_Bytes_Written_0_of_1 Then
                 MessageBox.Show("Unable to communicate with TCIC." & vbCrLf & "Possibly card in use by another application or none is connected.")
                 Do_End_Application()
             End If

@@ -194,7 +194,7 @@ Partial Public Class MDIGenForm
                         Exit Sub
                     Else
                         curSentString = ">"
-                        iLenTstr = 72
+                        iLenTstr = cLenTstr
                         curSentString = "<"
                         ' Clearing this flag stops later confirmations from re-entering the
                         ' save-all branch.
@@ -225,7 +225,7 @@ Partial Public Class MDIGenForm
                 frmSetup.txtSP_OnMax(channel).Enabled = True
                 frmSetup.btnSave2Library.Enabled = True
                 curSentString = ">"
-                iLenTstr = 72
+                iLenTstr = cLenTstr
                 curSentString = "<"
             Else
                 If SaveFromLibrary_Flag = True Then
@@ -244,12 +244,12 @@ Partial Public Class MDIGenForm
                         Next
                         frmSetup.Close()
                         curSentString = ">"
-                        iLenTstr = 72
+                        iLenTstr = cLenTstr
                         curSentString = "<"
                     End If
                 Else
                     curSentString = ">"
-                    iLenTstr = 72
+                    iLenTstr = cLenTstr
                     curSentString = "<"
                 End If
             End If
@@ -290,7 +290,7 @@ Partial Public Class MDIGenForm
                     frmSetup.txtSP_OffMin(channel).Enabled = True
                     frmSetup.btnSave2Library.Enabled = True
                     curSentString = ">"
-                    iLenTstr = 72
+                    iLenTstr = cLenTstr
                     curSentString = "<"
                 End If
             Else
@@ -308,7 +308,7 @@ Partial Public Class MDIGenForm
                     End If
                 Else
                     curSentString = ">"
-                    iLenTstr = 72
+                    iLenTstr = cLenTstr
                     curSentString = "<"
                 End If
             End If

@@ -210,7 +210,7 @@ Partial Public Class MDIGenForm
             ' shows that logging is running.
             If AutoFileName <> Nothing Then
                 If LastPath & AutoFileName <> "" Then
-                    If btnStartSave2file.Text = "Stop Save to File" Then
+                    If btnStartSave2file.Text = cStopSave2file Then
                         MessageBox.Show("Take into consideration! " & vbCr & " Last data produced by TCIC-MONITOR now are saved in the file: " & vbCr & LastPath & AutoFileName, "Notification!!!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         StopSave2File()
                     End If

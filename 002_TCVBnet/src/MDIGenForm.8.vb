@@ -604,7 +604,7 @@ Partial Public Class MDIGenForm
     ''' length or a parse failure returns Nothing.
     ''' </summary>
     Private Function MuL_NumberByString(ByVal Num As Single, ByVal CurStr As String) As String
-        If CurStr.Length <> 72 Then
+        If CurStr.Length <> cMaxStringLength Then
             Exit Function
         Else
             Try
@@ -625,7 +625,7 @@ Partial Public Class MDIGenForm
                     End If
                     TmpStr = TmpStr & NumStr & vbTab
                 Next NumOfc
-                If TmpStr.Length = 72 Then
+                If TmpStr.Length = cMaxStringLength Then
                     MuL_NumberByString = TmpStr
                     Exit Function
                 End If
@@ -639,10 +639,10 @@ Partial Public Class MDIGenForm
     ''' Nothing is returned unless both inputs and the result are exactly 72 characters.
     ''' </summary>
     Private Function String1_Plus_String2(ByVal CurStr1 As String, ByVal CurStr2 As String) As String
-        If CurStr1.Length <> 72 Then
+        If CurStr1.Length <> cMaxStringLength Then
             Exit Function
         Else
-            If CurStr2.Length <> 72 Then
+            If CurStr2.Length <> cMaxStringLength Then
                 Exit Function
             Else
                 Dim TmpStr As String
@@ -665,7 +665,7 @@ Partial Public Class MDIGenForm
                     End If
                     TmpStr = TmpStr & NumStr & vbTab
                 Next NumOfc
-                If TmpStr.Length = 72 Then
+                If TmpStr.Length = cMaxStringLength Then
                     String1_Plus_String2 = TmpStr
                     Exit Function
                 End If

@@ -2,8 +2,6 @@ Option Explicit On
 Imports System.IO.Ports
 
 
-Imports CrystalDecisions.CrystalReports.Engine
-Imports CrystalDecisions.Shared
 
 Imports System.Threading
 Imports System.Runtime.InteropServices
@@ -177,7 +175,7 @@ Inherits System.Windows.Forms.Form
     Private Function Do_Less(ByVal sd As String, ByVal GTCP As Int32) As Byte
 
         Dim curSDline As String
-        If Len(sd) = 92 Then
+        If Len(sd) = cLSL Then
             Try
                 curSDline = sd.Substring(0, cMaxStringLength)
 
@@ -191,10 +189,10 @@ Inherits System.Windows.Forms.Form
                         ' The counter runs 0 to 4, one step per Control_O_Time_Interval. At 2 no
                         ' case matches, so the previous pattern is kept for one more interval.
                         Select Case Control_O_Counter
-                            Case 0 : curSentString = "AbCdEfGh"
-                            Case 1 : curSentString = "aBcDeFgH"
-                            Case 3 : curSentString = "ABCDEFGH"
-                            Case 4 : curSentString = "abcdefgh"
+                            Case 0 : curSentString = c_1357_outON
+                            Case 1 : curSentString = c_2468_outON
+                            Case 3 : curSentString = c_ALL_outON
+                            Case 4 : curSentString = c_ALL_outOFF
                         End Select
 
                     End If

@@ -284,7 +284,7 @@ Partial Public Class MDIGenForm
         ' Only frames of exactly 72 or 92 characters are parsed. Any other length is dropped
         ' without touching the display, so a partial read never reaches the number conversion
         ' below.
-        If (StringOfPort.Length <> 72) AndAlso (StringOfPort.Length <> 92) Then Return
+        If (StringOfPort.Length <> cGrL) AndAlso (StringOfPort.Length <> cLSL) Then Return
         If CurGlobalStop Then Exit Sub
 
         Dim ArrTemperature(12) As String
@@ -581,7 +581,7 @@ Partial Public Class MDIGenForm
             System.Threading.Thread.Sleep(CurTimeDelay)
 
 
-            m_CommPort.Write(Encoding.ASCII.GetBytes(":a"))
+            m_CommPort.Write(Encoding.ASCII.GetBytes(c_aColon))
 
 
 CheckAgain_:
@@ -653,7 +653,7 @@ CheckAgain_:
             m_CommPort.Open(port, cBaudRate, 8, DataParity.Parity_None, _
                             DataStopBit.StopBit_1, 72)
 
-            m_CommPort.Write(Encoding.ASCII.GetBytes(":a"))
+            m_CommPort.Write(Encoding.ASCII.GetBytes(c_aColon))
 
             System.Threading.Thread.Sleep(200)
             m_CommPort.Write(Encoding.ASCII.GetBytes("V" & vbCr))

@@ -510,7 +510,7 @@ Partial Public Class FrmSetPoint
 
 
         CardAddress_Form = True
-        curSentString = ":a"
+        curSentString = c_aColon
         Invalid_ExitCardAddress_Flag = False
 
 
