@@ -20,7 +20,7 @@ Public Class Current_TC_Form
 
 #Region "Form"
     Public CurToolTipText_FlagUp As Boolean = False
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Current_TC_Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         GrBxChannelName.Text = " Channel " & Me.Tag
 

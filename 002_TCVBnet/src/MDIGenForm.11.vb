@@ -403,10 +403,10 @@ Partial Public Class MDIGenForm
             If sCode = "True" Or sCode = "False" Then
                 Me.m_IsModemFound = CBool(sCode)
             Else
-                RetVal = -1 : GoTo l_777
+                RetVal = -1 : GoTo Close_File
             End If
         Else
-            RetVal = -2 : GoTo l_777
+            RetVal = -2 : GoTo Close_File
         End If
 
         s = LineInput(i) : k = s.IndexOf("m_ModemPort: ")
@@ -417,13 +417,13 @@ Partial Public Class MDIGenForm
                 ' A saved port is used only if the current scan still lists it and it answers as a
                 ' TCIC port. If the card has been removed, the result is -8.
                 If Not Me.Is_port_in_File_TCIC_port(Me.m_ModemPort) Then
-                    RetVal = -8 : GoTo l_777
+                    RetVal = -8 : GoTo Close_File
                 End If
             Else
-                RetVal = -3 : GoTo l_777
+                RetVal = -3 : GoTo Close_File
             End If
         Else
-            RetVal = -4 : GoTo l_777
+            RetVal = -4 : GoTo Close_File
         End If
 
         s = LineInput(i) : k = s.IndexOf("TCIC_Board_Number: ")
@@ -435,15 +435,15 @@ Partial Public Class MDIGenForm
                 ' Get_TCIC_Board_Number saves the number of cards it found. With two or more cards
                 ' the file is therefore rejected on every start and the ports are scanned again.
                 If RetVal <> 1 Then
-                    RetVal = -5 : GoTo l_777
+                    RetVal = -5 : GoTo Close_File
                 End If
             Else
-                RetVal = -6 : GoTo l_777
+                RetVal = -6 : GoTo Close_File
             End If
         Else
-            RetVal = -7 : GoTo l_777
+            RetVal = -7 : GoTo Close_File
         End If
-l_777:
+Close_File:
         FileClose(i)
         Return RetVal
     End Function

@@ -147,7 +147,7 @@ Partial Public Class MDIGenForm
     Public iTCIC_ports(255) As Int32
     'This flag is set if the board is disconnected from computer:
     Dim Card_Not_Connected As Boolean
-    'The following variables are used only in 'FormMDIGen_Load()'
+    'The following variables are used only in 'MDIGenForm_Load()'
     Dim VirtStartTime(8) As Integer
     ''' <summary>
     ''' This starts at 25, copied from ciCurDateTimeSize, so changing that constant also changes
@@ -162,7 +162,7 @@ Partial Public Class MDIGenForm
     Dim cStartFile As String = "StartFile.txt" 'Used only in 'VirtualTimers_()'
     Dim cStopFile As String = "StopFile.txt"  'Used only in 'VirtualTimers_()'
     Dim cSavedFiles As String = "SavedFiles.txt" 'Used only in 'VirtualTimers_()'
-    Dim cFreeTCICNumber As String = "FreeTCICNumber.txt" 'Used only in 'FormMDIGen_Load()'
+    Dim cFreeTCICNumber As String = "FreeTCICNumber.txt" 'Used only in 'MDIGenForm_Load()'
     Public Counter As Long 'This counter value points to array of TCIC_ports(Counter) to find out which TCIC USB is currently sending its tags
     Public CounterGr As Long = 0 ' This counter value points to array of TCIC_ports(Counter) to switch group number through default 'GrNum=0' number
    'A counter variable 'OO_counter' is introduced to come into account for the difference between number of TCIC boards connected on
@@ -230,7 +230,7 @@ Partial Public Class MDIGenForm
     Dim RejectMaxIndex(FilterBufferSize) As Integer   'Number of continuous data reading to be rejected at above value.
 #End Region
 
-#Region "Declarations of 'FormMDIGen_Load' Global variables procedure ALREADY USED IN 'MODEM_ModuleComm.bas', 'ComWim.bas' and 'CreateMDIGenForm.bas' "
+#Region "Declarations of 'MDIGenForm_Load' Global variables procedure ALREADY USED IN 'MODEM_ModuleComm.bas', 'ComWim.bas' and 'CreateMDIGenForm.bas' "
 
     ''' <summary>
     ''' This is created by a field initialiser, so it exists before InitializeComponent runs in the

@@ -15,7 +15,7 @@ Partial Public Class MDIGenForm
     ''' <summary>
     ''' The splash form is shown before MainLoad runs.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MDIGenForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         zast = New frmWelcome
         zast.Show()
        
@@ -635,7 +635,7 @@ CheckAgain_:
                 Return False
             End Try
         Catch ex As Exception
-            ' Before Form1_Load sets TCIC_test_Flag, a port that fails to open just counts as not
+            ' Before MDIGenForm_Load sets TCIC_test_Flag, a port that fails to open just counts as not
             ' a card. After that, such a failure ends the application.
             If TCIC_test_Flag Then
                 MsgBox("Could not open port #" & port, , Me.Text)

@@ -18,7 +18,7 @@ Public Class frmWelcome
 
     End Sub
 	
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmWelcome_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         zast.Top = 0
         zast.Left = 0
         LbLWelcome.Text = "Welcome to TCIC-MONITOR V3.11"
