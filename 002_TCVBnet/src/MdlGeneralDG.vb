@@ -18,7 +18,7 @@ Public Const cLMaxNumber As Integer = 200000
 ''' <summary>
 ''' Four times cLMaxNumber, 800000.
 ''' </summary>
-Public Const cLMaxNumberLCIC As Integer = 4 * 200000
+Public Const cLMaxNumberLCIC As Integer = 4 * cLMaxNumber
 Public DeltaTimeLargeGraph As Integer
 Public TimeDivision As Short
 ''' <summary>
