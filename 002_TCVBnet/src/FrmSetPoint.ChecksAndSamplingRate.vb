@@ -587,30 +587,30 @@ Partial Public Class FrmSetPoint
         Dim PathToLibDir As String
         ' The library folder is relative to the current working directory, not to the executable.
         PathToLibDir = Pathcurdir & "\TCIC_Lib\"
-        Dim FullPaht As String
+        Dim FullPath As String
         Dim DefaultFileName As String
         DefaultFileName = "TCIC_Lib_" & GlobalObjects.GetAutoDateTimeMame() & ".txt"
         FileN = FreeFile()
         Dim LibFileName_InputBox As String
-        Dim ButtShittl As Integer
-        Dim ButtShitttop As Integer
+        Dim InputBoxLeft As Integer
+        Dim InputBoxTop As Integer
         Dim InputBoxTitle As String
         Dim InputBoxTextString As String
         Dim mResult As DialogResult
 
-        ButtShittl = btnSave2Library.Left + Me.Left
-        ButtShitttop = btnSave2Library.Top + Me.Top
-        ButtShittl = cbxOutputMode(1).Left
-        InputBoxTextString = "Accept the following file name or change it, then press 'OK' "
+        InputBoxLeft = btnSave2Library.Left + Me.Left
+        InputBoxTop = btnSave2Library.Top + Me.Top
+        InputBoxLeft = cbxOutputMode(1).Left
+        InputBoxTextString = cAcceptFileNameOrChange
 
-        InputBoxTitle = "Saving Card- & TCIC-Monitor Settings into Library"
+        InputBoxTitle = cSave2LibCap
         Do
-            LibFileName_InputBox = InputBox(InputBoxTextString, InputBoxTitle, DefaultFileName, ButtShittl, ButtShitttop)
+            LibFileName_InputBox = InputBox(InputBoxTextString, InputBoxTitle, DefaultFileName, InputBoxLeft, InputBoxTop)
 
             ' An empty result, which includes pressing Cancel, closes this form and the
             ' transparent form without saving.
             If LibFileName_InputBox <> "" Then
-                FullPaht = PathToLibDir & LibFileName_InputBox
+                FullPath = PathToLibDir & LibFileName_InputBox
             Else
                 GlobalObjects.frmTransp.FinalExit = False
                 Me.Close()
@@ -620,8 +620,8 @@ Partial Public Class FrmSetPoint
             End If
             ' Answering No asks for the name again. Yes overwrites, since Output mode truncates
             ' the file.
-            If System.IO.File.Exists(FullPaht) = True Then
-                mResult = MessageBox.Show("File " & FullPaht & " already exists! " & vbCr _
+            If System.IO.File.Exists(FullPath) = True Then
+                mResult = MessageBox.Show("File " & FullPath & " already exists! " & vbCr _
                         & "Do you want to overwrite it? ", "File exists warning...", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
                 If mResult = System.Windows.Forms.DialogResult.No Then  ' 7 = No
                 Else
@@ -632,11 +632,11 @@ Partial Public Class FrmSetPoint
             End If
         Loop
 
-        FileOpen(FileN, FullPaht, OpenMode.Output)
+        FileOpen(FileN, FullPath, OpenMode.Output)
         GlobalObjects.LastLibraryFileNamePrev = GlobalObjects.LastLibraryFileName
-        GlobalObjects.LastLibraryFileName = GlobalObjects.Get_ShortFileName(FullPaht)
+        GlobalObjects.LastLibraryFileName = GlobalObjects.Get_ShortFileName(FullPath)
         Me.Text = GlobalObjects.LastLibraryFileName
-        Me.curSaveLibFile = FullPaht
+        Me.curSaveLibFile = FullPath
         ' File layout: header, sampling rate, the two filters, degree unit, then one line per
         ' channel, "n, name, type, mode, SP-On, SP-Off, Lo, Hi", then the calibration line and a
         ' closing line.

@@ -164,13 +164,13 @@ Partial Public Class FrmSetPoint
 		If IsNumeric(cbxFilter.Text) = False Then
 			cbxFilter.Text = "Off"
 		Else
-			Dim Fff As Integer
+			Dim FilterLevel As Integer
 			Dim FilterValue As Integer
 			
-			Fff = CInt(cbxFilter.Text)
-			Select Case Fff
+			FilterLevel = CInt(cbxFilter.Text)
+			Select Case FilterLevel
 				Case 2, 4, 8, 16, 32, 64, 128, 256
-					FilterValue = Fff
+					FilterValue = FilterLevel
 				Case Else
 					cbxFilter.Text = "Off"
 			End Select

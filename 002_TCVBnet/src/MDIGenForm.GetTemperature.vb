@@ -47,7 +47,7 @@ Partial Public Class MDIGenForm
             End If
             ' Opens the port with 8 data bits, no parity and 1 stop bit.
             m_CommPort.Open(m_ModemPort, cBaudRate, 8, COMport_DirectUSB.DataParity.Parity_None, COMport_DirectUSB.DataStopBit.StopBit_1, 4096)
-            LastTimeMS = CInt(0)
+            LastTimeMS = 0
             ErrorCounter = 0
 
             ' Tracks whether the "unable to communicate" message has already been shown. A second
@@ -368,7 +368,7 @@ Here:
                                                 Thread.Sleep(800)
                                             Else
                                                 GlobalObjects.curSentString = GlobalObjects.frmSetup.GetOutputModeString
-                                                GlobalObjects.g_curChannel = CInt(0)
+                                                GlobalObjects.g_curChannel = 0
                                                 GlobalObjects.frmSetup.SentBackColor2OutputMode(System.Drawing.Color.Yellow)
                                             End If
                                         End If
