@@ -146,7 +146,7 @@ Inherits System.Windows.Forms.Form
             ' Below 100 ms the wait is half the interval, e.g. 50 ms gives 25 ms; from 100 ms up
             ' it is the full interval.
             If m_SampleInterval_in_ms < 100 Then
-                Time_Step = CType(0.5 * CDbl(m_SampleInterval_in_ms), Int32)
+                Time_Step = CType(0.5 * m_SampleInterval_in_ms, Int32)
             Else
                 Time_Step = m_SampleInterval_in_ms
             End If
@@ -240,7 +240,7 @@ Inherits System.Windows.Forms.Form
                 ' SampCompensation is cleared only for these fast rates; otherwise it keeps
                 ' whatever value it last had.
                 If m_SampleInterval_in_ms < 100 Then
-                    Time_Step = CType(0.5 * CDbl(m_SampleInterval_in_ms), Int32)
+                    Time_Step = CType(0.5 * m_SampleInterval_in_ms, Int32)
                     SampCompensation = 0
                 Else
                     Time_Step = m_SampleInterval_in_ms
